@@ -1,0 +1,37 @@
+Imports System.Drawing
+Imports System.Drawing.Imaging
+Imports System.Xml.XPath
+Imports System.Xml.Serialization
+Imports System.IO
+
+Public Class ImageHelper
+    ''' <summary>
+    ''' Pixel length of the thumbnail's longer side.
+    ''' </summary>
+    Private Shared ThumbnailSize As Integer = 130
+
+    Public Shared Function GetResizedThumbnail(ByVal Path As String) As Image
+        Dim FStream As New FileStream(Path, FileMode.Open, FileAccess.Read)
+        Dim Ratio As Double
+
+        Dim MyImg As Image = Image.FromStream(FStream)
+
+        With MyImg
+            ' The longer side becomes ThumbnailSize and the other keeps the aspect ratio, e.g.
+            ' 600x300 gives 130x65; a square falls to Else and gives 130x130.
+            If .Height > .Width Then
+                Ratio = .Width / .Height
+                MyImg = MyImg.GetThumbnailImage(ThumbnailSize * Ratio, ThumbnailSize, Nothing, IntPtr.Zero)
+            Else
+                Ratio = .Height / .Width
+                MyImg = MyImg.GetThumbnailImage(ThumbnailSize, ThumbnailSize * Ratio, Nothing, IntPtr.Zero)
+            End If
+        End With
+
+        Return MyImg
+    End Function
+
+    Public Shared Function GetThumbnailFromText(ByVal Path As String) As Image
+        Return Nothing
+    End Function
+End Class
