@@ -265,7 +265,7 @@ Public Class DlgDefine
         End If
     End Sub
 
-    Private Sub cmbDate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbDate_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDate.SelectedIndexChanged
         ' Set the date cutoff points
         Select Case cmbDate.SelectedIndex
             Case 0

@@ -274,7 +274,7 @@ Public Class DuplicateComparer
             Else
                 drDt = mSearchDB.GetFileSizeGroup(dr!FileSize)
                 CompareFileContent(drDt, GroupNumberCompared)
-                Dim intGCount As Integer = mSearchDB.UpdateDupeGroups(drDt)
+                mSearchDB.UpdateDupeGroups(drDt)
 
                 drDt = Nothing
             End If

@@ -581,7 +581,7 @@ Public Class MainForm
         Dim row As DataGridViewRow
         Try
             If pnlResult.dgvResult.SelectedRows.Count > 0 Then
-                ReDim arrFileId(pnlResult.dgvResult.SelectedRows.Count)
+                ReDim arrFileId(pnlResult.dgvResult.SelectedRows.Count - 1)
                 For Each row In pnlResult.dgvResult.SelectedRows
                     ' Collects the FileId of every selected row for marking.
                     arrFileId(intIndex) = CStr(row.Cells("FileId").Value)

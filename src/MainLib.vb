@@ -211,4 +211,61 @@ ErrHandler:
         ReportError(Err.Number, VB6.LoadResString(2088))
 
     End Sub
+
+    ''' <summary>
+    ''' Shows frmMyMsgBox unless Flag (a "don't show again" field of gUserSettings) is already set,
+    ''' and sets Flag to 1 when the box is closed with OK and its check box ticked.
+    ''' </summary>
+    Public Sub MyMsgBoxNSettings(ByRef Flag As Short, ByVal Message As String, ByVal Title As String, ByVal IconType As frmMyMsgBox.enumIconType)
+        On Error GoTo ErrHandler
+
+        If Flag <> 0 Then Exit Sub
+
+        Dim frm As New frmMyMsgBox
+        frm.Message = Message
+        frm.Title = Title
+        frm.IconType = IconType
+        frm.ShowDialog()
+        If frm.Rtn = frmMyMsgBox.enumMyMsgBoxRtn.rtnChecked Then Flag = 1
+        frm.Dispose()
+
+        Exit Sub
+ErrHandler:
+        ReportError(Err.Number, Resource.MyLoadResString(Resource.Common_MyMsgBoxNSettingsError))
+
+    End Sub
+
+    ''' <summary>
+    ''' True when the path lies on a network file system of this machine: the mount in /proc/mounts
+    ''' with the longest mount point holding the path has a network type, e.g. "/mnt/share/docs" on
+    ''' a cifs mount at "/mnt/share". A "\\server\share\..." path counts when that share is mounted
+    ''' here (a network mount from "//server/share"); any other path starting with "\\", such as an
+    ''' Outlook folder path "\\Personal Folders\Inbox", is no file system path and gives False.
+    ''' </summary>
+    Public Function IsNetworkDrive(ByVal Path As String) As Boolean
+        Dim netTypes() As String = {"nfs", "nfs4", "cifs", "smb3", "smbfs", "ncpfs", "afs", "coda", "ceph", "fuse.sshfs", "fuse.davfs2", "fuse.glusterfs"}
+
+        Dim share As String = ""
+        If Path.StartsWith("\\") Then
+            Dim parts() As String = Path.Substring(2).Split("\"c)
+            If parts.Length < 2 Then Return False
+            share = "//" & parts(0) & "/" & parts(1)
+        End If
+
+        Dim bestLen As Integer = -1
+        Dim isNetwork As Boolean = False
+        For Each line As String In IO.File.ReadAllLines("/proc/mounts")
+            ' Fields: source, mount point, type, ...; a space in a name is written as \040.
+            Dim fields() As String = line.Split(" "c)
+            Dim source As String = fields(0).Replace("\040", " ")
+            Dim mountPoint As String = fields(1).Replace("\040", " ")
+            If share <> "" Then
+                If String.Compare(source, share, True) = 0 AndAlso netTypes.Contains(fields(2)) Then Return True
+            ElseIf (Path = mountPoint OrElse Path.StartsWith(mountPoint.TrimEnd("/"c) & "/")) AndAlso mountPoint.Length > bestLen Then
+                bestLen = mountPoint.Length
+                isNetwork = netTypes.Contains(fields(2))
+            End If
+        Next
+        Return isNetwork
+    End Function
 End Module

@@ -10,7 +10,7 @@ Partial Public Class RegForm
     Public nTrialDay As Single
     Private Sub cmdBuy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBuy.Click
         On Error Resume Next
-        BuyOnline()
+        RegHelper.BuyOnline()
     End Sub
     Private Sub cmdTry_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTry.Click
         Try
@@ -20,7 +20,7 @@ Partial Public Class RegForm
             End If
             Me.Hide()
         Catch ex As Exception
-            Call ErrorReport(ex)
+            Call ExpHelper.ErrorReport(ex)
         End Try
     End Sub
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
