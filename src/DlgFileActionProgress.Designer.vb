@@ -48,12 +48,15 @@ Partial Class DlgFileActionProgress
         'DlgFileActionProgress
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' Caption and border come before ClientSize: Mono sizes the window from the
+        ' style at the time ClientSize is set.
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Text = "Progress"
         Me.ControlBox = False
         Me.ClientSize = New System.Drawing.Size(424, 125)
         Me.Controls.Add(Me.LabelFile)
         Me.Controls.Add(Me.ProgressBar1)
         Me.Controls.Add(Me.Cancel_Button)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "DlgFileActionProgress"

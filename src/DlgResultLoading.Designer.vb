@@ -32,14 +32,16 @@ Partial Class DlgResultLoading
         'DlgResultLoading
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' Caption and border come before ClientSize: Mono sizes the window from the
+        ' style at the time ClientSize is set.
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Text = "Search Result"
         Me.ControlBox = False
         Me.ClientSize = New System.Drawing.Size(300, 55)
         Me.Controls.Add(Me.LabelMsg)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Name = "DlgResultLoading"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Search Result"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

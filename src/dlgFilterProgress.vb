@@ -1,12 +1,13 @@
 ''' <summary>
 ''' Shown modeless by MainForm.OnDefine while RefreshResult filters on the UI thread, then
-''' closed. No messages are pumped in between, so the dialog paints itself as soon as it shows.
+''' closed. No messages are pumped in between, so the dialog lets itself paint once it is shown.
 ''' </summary>
 Public Class dlgFilterProgress
 
-    Private Sub dlgFilterProgress_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-        If Visible Then
-            Refresh()
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        MyBase.SetVisibleCore(value)
+        If value Then
+            Application.DoEvents()
         End If
     End Sub
 

@@ -31,14 +31,16 @@ Partial Class dlgProgress
         'dlgProgress
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' Caption and border come before ClientSize: Mono sizes the window from the
+        ' style at the time ClientSize is set.
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Text = "Please wait"
         Me.ControlBox = False
         Me.ClientSize = New System.Drawing.Size(324, 44)
         Me.Controls.Add(Me.ProgressBar1)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Name = "dlgProgress"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "Please wait"
         Me.ResumeLayout(False)
 
     End Sub
