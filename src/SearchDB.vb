@@ -1496,6 +1496,7 @@ Public Class SearchDB
         Dim Tbl As Object = FilesDS.Tables("DupeGroups").GetChanges
         If Not Tbl Is Nothing Then
             mAdpDupeGroups.Update(Tbl)
+            FilesDS.Tables("DupeGroups").AcceptChanges()
         End If
     End Sub
 
