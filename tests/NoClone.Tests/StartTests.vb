@@ -20,8 +20,8 @@ Public Class StartTests
     <Fact>
     Public Sub TrialShowsDaysLeftAndRefusesEveryCode()
         SaveSetting("NC4", "Sig", "Sig", CStr(Int(Now.ToOADate) - 10))
-        SaveSetting(My.Application.Info.Title, "Reg", "UserName", "Someone")
-        SaveSetting(My.Application.Info.Title, "Reg", "RegCode", "ABCDE-FGHIJ-KLMNO")
+        SaveSetting("NoClone", "Reg", "UserName", "Someone")
+        SaveSetting("NoClone", "Reg", "RegCode", "ABCDE-FGHIJ-KLMNO")
         Dim regCode As New CRegCode
         Assert.False(regCode.isValRegCode("Someone", "ABCDE-FGHIJ-KLMNO"))
         Assert.False(regCode.isRegistered)

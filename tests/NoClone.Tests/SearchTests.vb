@@ -1,0 +1,133 @@
+''' <summary>
+''' The duplicate search (job 2) with its exclusions (job 3), definition (job 4) and reload (job 5),
+''' through SearchSession, SearchEngine, DuplicateComparer and SearchDB as the program joins them.
+''' </summary>
+Public Class SearchTests
+
+    Private Shared Sub MakeTree(ByVal fx As ScanFixture)
+        fx.Add("a.txt", "hello world")
+        fx.Add("sub\a_copy.txt", "hello world")
+        fx.Add("b.txt", "hello worle")
+        fx.Add("c.txt", "unique content")
+        fx.Add("excl\a3.txt", "hello world")
+    End Sub
+
+    <Fact>
+    Public Sub SearchGroupsIdenticalFilesAndLeavesOutExclusions()
+        Using fx As New ScanFixture
+            MakeTree(fx)
+            fx.Scan(exclusions:={(fx.Tree & "/excl").ToLower})
+            Dim rows As List(Of String) = fx.Groups()
+            Assert.Equal(2, rows.Count)
+            Assert.Equal(rows(0).Split(":"c)(1), rows(1).Split(":"c)(1))
+            Assert.Contains(rows, Function(r) r.StartsWith("a.txt:"))
+            Assert.Contains(rows, Function(r) r.StartsWith("a_copy.txt:"))
+            Assert.Equal(1, fx.DB.GetDupeGroupCount())
+            Assert.Equal(2, fx.DB.GetUIResultCount())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExclusionPatternLeavesOutMatchingFiles()
+        Using fx As New ScanFixture
+            MakeTree(fx)
+            fx.Scan(exclusions:={"*_copy.txt"})
+            Dim rows As List(Of String) = fx.Groups()
+            Assert.Equal(2, rows.Count)
+            Assert.DoesNotContain(rows, Function(r) r.StartsWith("a_copy.txt:"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OnlyGroupsWithATargetFileAreKept()
+        Using fx As New ScanFixture
+            fx.Add("x\one.txt", "first pair")
+            fx.Add("x\two.txt", "first pair")
+            fx.Add("x\three.txt", "second pair")
+            fx.Add("target\four.txt", "second pair")
+            fx.Scan(sources:={"x"}, targets:={"target"})
+            Dim rows As List(Of String) = fx.Groups()
+            Assert.Equal(2, rows.Count)
+            Assert.Contains(rows, Function(r) r.StartsWith("three.txt:"))
+            Assert.Contains(rows, Function(r) r.StartsWith("four.txt:"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SizeLimitsOfTheDefinitionApplyToTheScan()
+        Using fx As New ScanFixture
+            fx.Add("small1.txt", "tiny")
+            fx.Add("small2.txt", "tiny")
+            fx.Add("big1.txt", New String("x"c, 3000))
+            fx.Add("big2.txt", New String("x"c, 3000))
+            fx.Scan(minSize:=2048)
+            Assert.Equal(New List(Of String)({"big1.txt", "big2.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).OrderBy(Function(n) n).ToList())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FilterOnResultsKeepsFilesWithinTheLimits()
+        Using fx As New ScanFixture
+            fx.Add("small1.txt", "tiny")
+            fx.Add("small2.txt", "tiny")
+            fx.Add("big1.txt", New String("x"c, 3000))
+            fx.Add("big2.txt", New String("x"c, 3000))
+            fx.Scan()
+            Assert.Equal(4, fx.Groups().Count)
+            Dim filter As New SearchDB.FilterCriteria
+            filter.MinFileSize = 2
+            filter.MaxFileSize = -1
+            filter.FromDate = Now.AddDays(-1)
+            fx.DB.BuildFilterExpress(filter)
+            fx.DB.ClearPaging()
+            Assert.Equal(2, fx.DB.GetUIResultCount())
+            Assert.All(fx.Groups(), Sub(r) Assert.StartsWith("big", r))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChangedDefinitionRescansTheStoredFiles()
+        Using fx As New ScanFixture
+            fx.Add("a.txt", "same!")
+            fx.Add("sub\a.txt", "other")
+            fx.Scan()
+            Assert.Empty(fx.Groups())
+            Global.NoClone.My.MySettings.Default.SameFileContent = False
+            Global.NoClone.My.MySettings.Default.SameFileExt = False
+            Global.NoClone.My.MySettings.Default.SameFileName = True
+            fx.Scan(postScan:=True)
+            Assert.Equal(2, fx.Groups().Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StoredScanIsOfferedAfterRestart()
+        Using fx As New ScanFixture
+            MakeTree(fx)
+            fx.Scan()
+            Dim reopened As New SearchDB(IO.Path.Combine(fx.Root, "data"))
+            Assert.Equal(1, reopened.GetDupeGroupCount())
+            Assert.Equal(3, reopened.GetUIResultCount())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Jet's dialect that the jobs rest on: yes/no columns read back as Boolean with True stored as
+    ''' -1 (sum(Marked) in the Mark rules), TOP in a subquery (paging), and a multi-table update.
+    ''' </summary>
+    <Fact>
+    Public Sub JetBooleansPagingAndMultiTableUpdate()
+        Using fx As New ScanFixture
+            MakeTree(fx)
+            fx.Scan()
+            Dim page As DataTable = fx.DB.GetPageOfData(1, 1)
+            Assert.Equal(1, page.Rows.Count)
+            Assert.IsType(Of Boolean)(page.Rows(0)("Marked"))
+            fx.DB.MarkAllUnSelectedGroups()
+            Assert.Equal(2, fx.DB.GetNumberOfMarkedFile())
+            Assert.Equal(-2, CInt(fx.DB.ExecuteScalar("select sum(Marked) from Files")))
+            fx.DB.InvertMarks()
+            Assert.Equal(1, fx.DB.GetNumberOfMarkedFile())
+        End Using
+    End Sub
+End Class
