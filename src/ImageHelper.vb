@@ -32,6 +32,20 @@ Public Class ImageHelper
     End Function
 
     Public Shared Function GetThumbnailFromText(ByVal Path As String) As Image
-        Return Nothing
+        ' The beginning of the file's text, wrapped on a white square of ThumbnailSize (the size
+        ' GetResizedThumbnail gives a square picture); what does not fit is cut off.
+        Dim Buffer(511) As Char
+        Dim Text As String
+        Using Reader As New StreamReader(Path, True)
+            Text = New String(Buffer, 0, Reader.Read(Buffer, 0, Buffer.Length))
+        End Using
+
+        Dim MyImg As New Bitmap(ThumbnailSize, ThumbnailSize)
+        Using g As Graphics = Graphics.FromImage(MyImg), TextFont As New Font(FontFamily.GenericSansSerif, 7)
+            g.Clear(Color.White)
+            g.DrawString(Text, TextFont, Brushes.Black, New RectangleF(2, 2, ThumbnailSize - 4, ThumbnailSize - 4))
+        End Using
+
+        Return MyImg
     End Function
 End Class
