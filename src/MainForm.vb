@@ -124,8 +124,13 @@ Public Class MainForm
                 If MsgBox(strMessage, MsgBoxStyle.YesNo Or MsgBoxStyle.Information Or MsgBoxStyle.MsgBoxSetForeground) = MsgBoxResult.Yes Then
                     My.Settings.LastCheckUpdate = Now
                     Process.Start("http://updates.example/download.asp")
-                    ' The form closes once the download page has been opened.
-                    Close()
+                    ' The form closes once the download page has been opened; at start, once it
+                    ' is shown, because Mono cannot show a form closed inside its Load.
+                    If AtStartup Then
+                        AddHandler Shown, Sub() Close()
+                    Else
+                        Close()
+                    End If
                 Else
                     ' Declining stores a time 13 days back, so the 14-day window ends about one
                     ' day later. Example: declining on the 1st stores the 19th of the previous
@@ -145,6 +150,12 @@ Public Class MainForm
         Try
             RegHelper.CheckReg()
             InitReg()
+            ' The tip of the day shows until its "Show Tips at Startup" box is cleared.
+            gUserSettings.ShowAtStartup = CShort(GetSetting(My.Application.Info.Title, "Options", "Show Tips at Startup", "1"))
+            If gUserSettings.ShowAtStartup <> 0 Then
+                Dim frm As New frmTip
+                frm.ShowDialog()
+            End If
             ' The flag is cleared before InitDB, because InitDB sets it again when the user
             ' reloads the previous scan.
             MainLib.gHaveScanned = False

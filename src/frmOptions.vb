@@ -28,7 +28,7 @@ ErrHandler:
 		sDefFilename = gUserSettings.DefaultEditor & Space(1024) & vbNullChar & vbNullChar
 		sInitDir = gUserSettings.DefaultEditor
 		
-		MsgBox("TODO: Path = MyGetDlgFileName(sFilters, Me.Handle.ToInt32, True, sDlgTitle, sDefFilename, sDefExtension, sInitDir)")
+		Path = MyGetDlgFileName(sFilters, Me.Handle.ToInt32, True, sDlgTitle, sDefFilename, sDefExtension, sInitDir)
 		
 
 		If Path <> "" Then
