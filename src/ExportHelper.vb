@@ -17,8 +17,8 @@ Public Class ExportHelper
                 timeStamp = Now.ToFileTime
                 timeStampFullPath = Path & "." & timeStamp
                 ' RenameFile takes a bare file name, not a path, hence the text after the last
-                ' backslash.
-                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOf("\") + 1) & "." & timeStamp)
+                ' backslash or slash.
+                My.Computer.FileSystem.RenameFile(Path, Path.Substring(Path.LastIndexOfAny("\/") + 1) & "." & timeStamp)
             End If
 
             Dim db As New SearchDB
@@ -52,7 +52,7 @@ Public Class ExportHelper
         Catch ex As Exception
             ExpHelper.ErrorReport(ex)
             If My.Computer.FileSystem.FileExists(timeStampFullPath) Then
-                My.Computer.FileSystem.RenameFile(timeStampFullPath, Path)
+                My.Computer.FileSystem.MoveFile(timeStampFullPath, Path)
             End If
         End Try
     End Sub

@@ -1891,11 +1891,11 @@ Public Class SearchDB
         Select Case choose
             Case 0
                 ' A Jet SELECT INTO with a [Text;DATABASE=folder].[file] target writes a text
-                ' file. The path must contain a backslash: "C:\out\r.csv" gives DATABASE=C:\out
+                ' file. The path must contain a backslash or slash: "C:\out\r.csv" gives DATABASE=C:\out
                 ' and table [r.csv].
                 Sql = "Select distinctrow f.Marked, d.FolderPath, f.FileName, Int(CDbl(f.FileSize)) as FileSize, f.FileID, f.ModDate, " & _
                       "iif(f.NTFSNumOfLinks>1, 'True', 'False') as SingleInstanced, f.NTFSNumOfLinks, " & _
-                      "g.DupeGroupID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOf("\")) & "].[" & path.Substring(path.LastIndexOf("\") + 1) & "] from (Files f inner join " & _
+                      "g.DupeGroupID into [Text;DATABASE=" & path.Substring(0, path.LastIndexOfAny("\/")) & "].[" & path.Substring(path.LastIndexOfAny("\/") + 1) & "] from (Files f inner join " & _
                       "Folders d on f.folderId=d.FolderId) inner join DupeGroups g on g.FileID=f.FileID " & _
                       "Order by g.DupeGroupID"
             Case 1

@@ -92,7 +92,7 @@ Namespace Global.System.Data.OleDb
         ''' The command as SQLite runs it: the Jet SQL translated (for a stored procedure, the saved
         ''' query's SQL), with the parameters bound by position to the ? marks.
         ''' </summary>
-        Friend Function ToSqlite() As SqliteCommand
+        Friend Function ToSqlite(Optional ByRef exportTo As String = Nothing) As SqliteCommand
             Dim sql As String = CommandText
             If CommandType = CommandType.StoredProcedure Then
                 Using look As New SqliteCommand("SELECT SqlText FROM _Procedures WHERE Name = ? COLLATE NOCASE", Connection.Sqlite)
@@ -101,15 +101,18 @@ Namespace Global.System.Data.OleDb
                 End Using
                 If sql Is Nothing Then Throw New InvalidOperationException("The database has no saved query '" & CommandText & "'.")
             End If
-            Dim cmd As New SqliteCommand(JetSql.Translate(sql, Connection.Sqlite), Connection.Sqlite)
+            Dim cmd As New SqliteCommand(JetSql.Translate(sql, Connection.Sqlite, exportTo), Connection.Sqlite)
             For Each p As OleDbParameter In Parameters
                 cmd.Parameters.Add(New SqliteParameter With {.Value = JetSql.Value(p.Value)})
             Next
             Return cmd
         End Function
 
+        ''' <summary>Runs the command; a SELECT ... INTO a text file or Excel sheet writes it (JetExport).</summary>
         Public Function ExecuteNonQuery() As Integer
-            Using cmd As SqliteCommand = ToSqlite()
+            Dim exportTo As String = Nothing
+            Using cmd As SqliteCommand = ToSqlite(exportTo)
+                If exportTo IsNot Nothing Then Return JetExport.Write(exportTo, cmd)
                 Return cmd.ExecuteNonQuery()
             End Using
         End Function

@@ -40,7 +40,11 @@ Namespace Global.System.Data.OleDb
             Return Unquote(t(t.FindIndex(Function(s) s.Equals("FROM", StringComparison.OrdinalIgnoreCase)) + 1))
         End Function
 
-        Shared Function Translate(ByVal sql As String, ByVal conn As SqliteConnection) As String
+        ''' <summary>
+        ''' The SQL as SQLite runs it. A SELECT ... INTO a text file or an Excel sheet comes back as the
+        ''' plain select, with its target, e.g. "[Text;DATABASE=C:\out].[r.csv]", in exportTo.
+        ''' </summary>
+        Shared Function Translate(ByVal sql As String, ByVal conn As SqliteConnection, Optional ByRef exportTo As String = Nothing) As String
             Dim t As List(Of String) = Tokenize(sql)
             Dim k As Integer
 
@@ -95,15 +99,16 @@ Namespace Global.System.Data.OleDb
                     If k > 0 Then
                         Dim fromAt As Integer = IndexAtLevel(t, k, "FROM")
                         Dim target As List(Of String) = t.GetRange(k + 1, If(fromAt < 0, t.Count, fromAt) - k - 1)
+                        t.RemoveRange(k, target.Count + 1)
                         If target(0).StartsWith("[Text;", StringComparison.OrdinalIgnoreCase) OrElse target(0).StartsWith("[Excel", StringComparison.OrdinalIgnoreCase) Then
                             ' Export (ExportResult): Jet writes a text file or an Excel sheet through
-                            ' the installable ISAM named in the target. That belongs to the export job.
-                            Throw New NotImplementedException("SELECT INTO " & String.Join("", target) & " is not supported by the OleDb stand-in yet")
+                            ' the installable ISAM named in the target; JetExport does that here.
+                            exportTo = String.Join("", target)
+                        Else
+                            t.InsertRange(0, {"CREATE", "TABLE"})
+                            t.InsertRange(2, target)
+                            t.Insert(2 + target.Count, "AS")
                         End If
-                        t.RemoveRange(k, target.Count + 1)
-                        t.InsertRange(0, {"CREATE", "TABLE"})
-                        t.InsertRange(2, target)
-                        t.Insert(2 + target.Count, "AS")
                     End If
                 Case "ALTER"
                     ' add column X counter: the new autonumber numbers the rows in their order.
