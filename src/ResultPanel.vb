@@ -139,7 +139,9 @@ Public Class ResultPanel
     End Sub
 
 
-    Private Sub dgvResult_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvResult.CellClick
+    ' Handles the content click, raised after CellClick: only then does a clicked check box hold
+    ' its new state (EditedFormattedValue) for PushItem to store.
+    Private Sub dgvResult_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvResult.CellContentClick
         PushItem(e)
         UpdateNumOfMarked()
 
@@ -222,7 +224,7 @@ Public Class ResultPanel
         Select Case dgvResult.Columns(e.ColumnIndex).Name
             Case "Marked"
                 dgvResult.Update()
-                Dim toggleHidden As Boolean = CType(cells("Marked").Value, Boolean)
+                Dim toggleHidden As Boolean = CType(cells("Marked").EditedFormattedValue, Boolean)
                 memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, toggleHidden)
 
                 mSrchDB.UpdateFile(cells("FileID").Value, cells("FileName").Value, toggleHidden)

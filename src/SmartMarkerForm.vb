@@ -180,7 +180,9 @@ Error_Renamed:
                 'Handles UNC Path (Network Path)
                 s = s.Substring(2)
             End If
-            Dim path() As String = s.Split("\")
+            Dim path() As String = s.Split("\"c, "/"c)
+            ' A path from the root folder "/" starts with an empty segment: the root node is "/".
+            If path(0) = "" Then path(0) = "/"
             Dim n As TreeNode
             ' The key indexer returns Nothing for a missing key, so each root segment is added
             ' only once.
