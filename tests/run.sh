@@ -6,8 +6,9 @@ cd "$(dirname "$0")/.."
 dotnet build tests/NoClone.Tests/NoClone.Tests.vbproj -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
-xvfb-run -a mono "$runner" tests/NoClone.Tests/bin/Debug/net48/NoClone.Tests.dll -noshadow -parallel none 2>&1 | tee /tmp/noclone-tests.log
+log=$(mktemp)
+xvfb-run -a mono "$runner" tests/NoClone.Tests/bin/Debug/net48/NoClone.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
 rc=${PIPESTATUS[0]}
-sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' /tmp/noclone-tests.log | tail -1 |
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$log" | tail -1 |
     awk '{ printf "%d passed, %d failed, %d skipped\n", $1 - $2 - $3 - $4, $2 + $3, $4 }'
 exit $rc
