@@ -76,7 +76,7 @@ Public Class SearchEngine
                     StartDirSearch(tSearchFolder, sFolder.Subfolder, SrchArgs.IncludedHidden, sFolder.SearchMaster)
 
                 Case Else
-                    EmailDirSearch(tSearchFolder)
+                    EmailDirSearch(sFolder.EntryId)
 
             End Select
 
@@ -130,8 +130,6 @@ Public Class SearchEngine
 
         InitSearchDB()
         InitOLHelper()
-
-        Dim lFolderId As Long = mSearchDB.AddFolderNow(enumSourceType.Emails, sDir)
 
         'Recursively process the structure
         EmailDirRecSearch(mOLHelper.EntryID2MAPIFolder(sDir))
@@ -308,6 +306,7 @@ Public Class SearchEngine
 
         For Each thisDiR In tDS.Rows
             pctDS += 1
+            If thisDiR("SourceType") = enumSourceType.Emails Then Continue For
 
             thisExcludeFolders = New System.Collections.Specialized.StringCollection
 

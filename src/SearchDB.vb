@@ -144,6 +144,7 @@ Public Class SearchDB
         If sSourceType = SearchEngine.enumSourceType.FileSystem Then
             drow("FolderPath") = sFolder
         Else
+            If mOLHelper Is Nothing Then mOLHelper = New OLHelper
             drow("FolderPath") = mOLHelper.OLNS.GetFolderFromID(sFolder).FolderPath
         End If
         drow("MachineID") = 0
@@ -151,7 +152,7 @@ Public Class SearchDB
         ' Creating the builder attaches it to the adapter, and Update uses it to generate the
         ' INSERT, UPDATE and DELETE commands. Without it, Update fails on changed rows.
         Dim cbFolders As New OleDbCommandBuilder(mAdpFolders)
-        mAdpFolders.Update(FilesDS.Tables("Folders").GetChanges)
+        mAdpFolders.Update(FilesDS.Tables("Folders"))
         If mIsFolders1stRefill Then
             mAdpFolders.Fill(FilesDS, 0, 1, "Folders")
             mIsFolders1stRefill = False
@@ -251,7 +252,7 @@ Public Class SearchDB
             ' "report" and ".txt"; "README" gives 6, "README" and "".
             Dim ExtPos As Integer = drow("FileName").ToString.LastIndexOf(".")
             If ExtPos = -1 Then
-                drow("ExtPos") = sName.Length
+                drow("ExtPos") = drow("FileName").ToString.Length
             Else
                 drow("ExtPos") = ExtPos
             End If
@@ -269,7 +270,7 @@ Public Class SearchDB
 
             Dim PK(1) As Object
 
-            PK(0) = sName
+            PK(0) = drow("FileName")
             PK(1) = nFolderID
 
             ' A file already present under the same name and folder is not added again.

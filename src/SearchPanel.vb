@@ -222,10 +222,9 @@ Skip:
                 Else
                     objPath = lstPath.Items.Add(strExt, SearchSourceIcon.ssiFiles)
                 End If
-
-                objPath.SubItems.Add(IIf(chkSubDir.Checked, MyLoadResString(3000).ToString, _
-                        MyLoadResString(3001).ToString))
             End If
+            objPath.SubItems.Add(IIf(chkSubDir.Checked, MyLoadResString(3000).ToString, _
+                    MyLoadResString(3001).ToString))
             ' The network test uses sPath, which has no trailing backslash and has not been
             ' swapped to its UNC form.
             If IsNetworkDrive(sPath) Then
