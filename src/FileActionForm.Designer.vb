@@ -143,7 +143,6 @@ Partial Class FileActionForm
         resources.ApplyResources(Me.OKButton, "OKButton")
         Me.OKButton.BackColor = System.Drawing.SystemColors.Control
         Me.OKButton.Cursor = System.Windows.Forms.Cursors.Default
-        Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.OKButton.ForeColor = System.Drawing.SystemColors.ControlText
         Me.OKButton.Name = "OKButton"
         Me.OKButton.UseVisualStyleBackColor = False

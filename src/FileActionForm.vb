@@ -227,12 +227,10 @@ EndSub:
                     CollData.Add(bCreateDirStruct, "CreateDirStruct")
                     CollData.Add(bOpenDestFolder, "bOpenDestFolder")
                     CollData.Add(chkRemoveEmptyDir.Checked, "chkRemoveEmptyDir")
-                    ' The worker starts before the progress dialog opens. ShowDialog keeps pumping
-                    ' messages, so ProgressChanged and RunWorkerCompleted reach the UI thread
-                    ' while it is open.
-                    Me.BackgroundWorker1.RunWorkerAsync(CollData)
-
-                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeMove)
+                    ' The progress dialog starts the worker once it is shown. ShowDialog keeps
+                    ' pumping messages, so ProgressChanged and RunWorkerCompleted reach the UI
+                    ' thread while it is open.
+                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeMove, CollData)
                     mdlgActionProgress.ShowDialog()
 
 
@@ -242,9 +240,7 @@ EndSub:
                     CollData.Add(sTo, "sDestFolder")
                     CollData.Add(bCreateDirStruct, "CreateDirStruct")
                     CollData.Add(bOpenDestFolder, "bOpenDestFolder")
-                    Me.BackgroundWorker1.RunWorkerAsync(CollData)
-
-                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeCopy)
+                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeCopy, CollData)
                     mdlgActionProgress.ShowDialog()
 
                     If bOpenDestFolder Then
@@ -262,28 +258,24 @@ EndSub:
                     ' The key says "AllowUndo", but it holds a RecycleOption value, not a Boolean.
                     CollData.Add(vDelOption, "AllowUndo")
                     CollData.Add(chkRemoveEmptyDir.Checked, "chkRemoveEmptyDir")
-                    Me.BackgroundWorker1.RunWorkerAsync(CollData)
-
-                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeDel)
+                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeDel, CollData)
                     mdlgActionProgress.ShowDialog()
 
 
                 Case enumOpType.OpTypeHardLink
                     ' Hard link and shortcut need no argument. DoWork does not read e.Argument for
                     ' them.
-                    Me.BackgroundWorker1.RunWorkerAsync()
-
-                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeHardLink)
+                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeHardLink, Nothing)
                     mdlgActionProgress.ShowDialog()
 
                 Case enumOpType.optypeShortcut
-                    Me.BackgroundWorker1.RunWorkerAsync()
-
-                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.optypeShortcut)
+                    mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.optypeShortcut, Nothing)
                     mdlgActionProgress.ShowDialog()
 
 
             End Select
+            ' Set here rather than by the button, so the early exits above keep the form open.
+            Me.DialogResult = Windows.Forms.DialogResult.Yes
             Me.Hide()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
@@ -437,15 +429,16 @@ EndSub:
     End Sub
 
     ''' <summary>
-    ''' Disposing the progress dialog closes it and lets its ShowDialog in OKButton_Click return.
+    ''' Closing the progress dialog lets its ShowDialog in OKButton_Click return (under Mono a dialog
+    ''' disposed inside its own ShowDialog never returns).
     ''' The completion message is shown on top of this form.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If e.Cancelled Then
-            mdlgActionProgress.Dispose()
+            mdlgActionProgress.Close()
         End If
         AppLogHelper.LogFileActionComplete()
-        mdlgActionProgress.Dispose()
+        mdlgActionProgress.Close()
         Dim dlg As DlgError = New DlgError("File Action Complete")
 
         dlg.ShowDialog()

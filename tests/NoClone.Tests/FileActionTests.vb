@@ -1,0 +1,188 @@
+Imports System.ComponentModel
+Imports System.IO
+
+''' <summary>
+''' The file actions (job 8) through FileAction and SearchDB as FileActionForm joins them: the
+''' options go into a keyed Collection as OKButton_Click builds it, Run reads them back and calls
+''' FileAction as BackgroundWorker1_DoWork does, then reads the grid as MainForm's refresh does.
+''' </summary>
+Public Class FileActionTests
+
+    Private Shared Function Run(ByVal fx As ScanFixture, ByVal op As FileActionForm.enumOpType, Optional ByVal CollData As Collection = Nothing) As List(Of String)
+        Dim worker As New BackgroundWorker
+        Dim action As New FileAction(fx.DB)
+        Select Case op
+            Case FileActionForm.enumOpType.OpTypeHardLink
+                action.ReplaceByHardLink(worker)
+            Case FileActionForm.enumOpType.optypeShortcut
+                action.ReplaceByShortCut(worker)
+            Case FileActionForm.enumOpType.OpTypeMove
+                action.MoveFiles(CollData.Item("sDestFolder"), CollData.Item("CreateDirStruct"), CollData.Item("chkRemoveEmptyDir"), worker)
+                If CollData.Item("chkRemoveEmptyDir") Then action.RemoveEmptyDir(worker)
+            Case FileActionForm.enumOpType.OpTypeCopy
+                action.CopyFiles(CollData.Item("sDestFolder"), CollData.Item("CreateDirStruct"), worker)
+            Case FileActionForm.enumOpType.OpTypeDel
+                action.DeleteFiles(CollData.Item("AllowUndo"), CollData.Item("chkRemoveEmptyDir"), worker)
+                If CollData.Item("chkRemoveEmptyDir") Then action.RemoveEmptyDir(worker)
+        End Select
+        fx.DB.ClearPaging()
+        Return fx.Groups()
+    End Function
+
+    Private Shared Function Options(ByVal removeEmptyDir As Boolean, Optional ByVal dest As String = Nothing, Optional ByVal dirStruct As Boolean = False, Optional ByVal recycle As FileIO.RecycleOption = FileIO.RecycleOption.DeletePermanently) As Collection
+        Dim CollData As New Collection
+        If dest Is Nothing Then
+            CollData.Add(recycle, "AllowUndo")
+        Else
+            CollData.Add(dest, "sDestFolder")
+            CollData.Add(dirStruct, "CreateDirStruct")
+            CollData.Add(False, "bOpenDestFolder")
+        End If
+        CollData.Add(removeEmptyDir, "chkRemoveEmptyDir")
+        Return CollData
+    End Function
+
+    ''' <summary>
+    ''' Two groups, x.txt in a and b, y.txt in a, b, c and c\d; a\x.txt, a\y.txt and c\d\y.txt
+    ''' are marked as Mark > Selected rows marks them.
+    ''' </summary>
+    Private Shared Sub ScanAndMark(ByVal fx As ScanFixture)
+        For Each f As String In {"a\x.txt", "b\x.txt", "a\y.txt", "b\y.txt", "c\y.txt", "c\d\y.txt"}
+            fx.Add(f, f.Substring(f.Length - 5, 1) & "!")
+        Next
+        fx.Scan()
+        MarkRows(fx, True, "a/x.txt", "a/y.txt", "c/d/y.txt")
+    End Sub
+
+    Private Shared Sub MarkRows(ByVal fx As ScanFixture, ByVal value As Boolean, ByVal ParamArray files() As String)
+        Dim ids As New List(Of String)
+        For Each r As DataRow In fx.DB.GetUIResult(0, 1000).Rows
+            If files.Contains(Path.Combine(r("FolderPath"), r("FileName")).Substring(fx.Tree.Length + 1)) Then ids.Add(r("FileID"))
+        Next
+        fx.DB.MarkSelected(value, ids.ToArray())
+    End Sub
+
+    Private Shared Function FilesUnder(ByVal folder As String) As String()
+        Return Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Select(Function(f) f.Substring(folder.Length + 1)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub DeleteToRecycleBinRemovesEmptiedFoldersAndGoneFiles()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            Dim dataHome As String = Path.Combine(fx.Root, "share")
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", dataHome)
+            Dim rows As List(Of String) = Run(fx, FileActionForm.enumOpType.OpTypeDel, Options(True, recycle:=FileIO.RecycleOption.SendToRecycleBin))
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Nothing)
+            Assert.Equal({"b/x.txt", "b/y.txt", "c/y.txt"}, FilesUnder(fx.Tree))
+            Assert.False(Directory.Exists(Path.Combine(fx.Tree, "a")) Or Directory.Exists(Path.Combine(fx.Tree, "c/d")))
+            Assert.Equal({"x.txt", "y.2.txt", "y.txt"}, FilesUnder(Path.Combine(dataHome, "Trash/files")))
+            Assert.Equal(2, rows.Count)
+            Assert.All(rows, Sub(r) Assert.StartsWith("y.txt:", r))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MoveKeepsTheFolderStructureBelowTheCommonParent()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            Dim dest As String = Path.Combine(fx.Root, "dest")
+            Dim rows As List(Of String) = Run(fx, FileActionForm.enumOpType.OpTypeMove, Options(True, dest, True))
+            Assert.Equal({"tree/a/x.txt", "tree/a/y.txt", "tree/c/d/y.txt"}, FilesUnder(dest))
+            Assert.Equal({"b/x.txt", "b/y.txt", "c/y.txt"}, FilesUnder(fx.Tree))
+            Assert.False(Directory.Exists(Path.Combine(fx.Tree, "a")))
+            Assert.Equal(2, rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopyWithoutStructureNamesClashesCopyOf()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            MarkRows(fx, True, "b/y.txt")
+            Dim dest As String = Path.Combine(fx.Root, "dest")
+            Dim rows As List(Of String) = Run(fx, FileActionForm.enumOpType.OpTypeCopy, Options(False, dest))
+            Assert.Equal({"Copy (1) of y.txt", "Copy of y.txt", "x.txt", "y.txt"}, FilesUnder(dest))
+            Assert.Equal(6, FilesUnder(fx.Tree).Length)
+            Assert.Equal(6, rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HardLinksLeaveEachGroupOnOneInode()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            Dim before As List(Of String) = fx.Groups()
+            Dim rows As List(Of String) = Run(fx, FileActionForm.enumOpType.OpTypeHardLink)
+            Assert.Equal(before, rows)
+            Assert.Equal(Inode(fx, "a/x.txt"), Inode(fx, "b/x.txt"))
+            Assert.Equal({Inode(fx, "a/y.txt")}, {"b/y.txt", "c/y.txt", "c/d/y.txt"}.Select(Function(f) Inode(fx, f)).Distinct())
+            Assert.NotEqual(Inode(fx, "a/x.txt"), Inode(fx, "a/y.txt"))
+        End Using
+    End Sub
+
+    Private Shared Function Inode(ByVal fx As ScanFixture, ByVal file As String) As Integer
+        Dim high, low, links, drive As Integer
+        NTFSFileHelper.GetFileUniqueIndex(Path.Combine(fx.Tree, file), high, low, links, drive)
+        Return low
+    End Function
+
+    <Fact>
+    Public Sub ShortcutsReplaceMarkedFilesByLinksToAnUnmarkedOne()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            Run(fx, FileActionForm.enumOpType.optypeShortcut)
+            Assert.Equal({"a/x.lnk", "a/y.lnk", "b/x.txt", "b/y.txt", "c/d/y.lnk", "c/y.txt"}, FilesUnder(fx.Tree))
+            For Each link As String In {"a/x.lnk", "a/y.lnk", "c/d/y.lnk"}
+                Assert.True(File.GetAttributes(Path.Combine(fx.Tree, link)).HasFlag(FileAttributes.ReparsePoint))
+                Assert.Equal(link.Substring(link.Length - 5, 1) & "!", File.ReadAllText(Path.Combine(fx.Tree, link)))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The actions ask about a file only when its date, as ToString shows it, differs from the
+    ''' scanned one: sub-second differences of the stored date do not count.
+    ''' </summary>
+    <Fact>
+    Public Sub OnlyFilesChangedAfterTheScanCountAsModified()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            File.SetLastWriteTime(Path.Combine(fx.Tree, "a/y.txt"), Now.AddHours(1))
+            Dim modified As New List(Of String)
+            Dim reader = fx.DB.GetMarkedFilesReader()
+            While reader.Read()
+                Dim file1 As String = Path.Combine(reader("FolderPath"), reader("FileName"))
+                If File.GetLastWriteTime(file1).ToString <> Convert.ToDateTime(reader("ModDate")).ToString Then modified.Add(reader("FileName"))
+            End While
+            Assert.Equal({"y.txt"}, modified)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The trial acts on the first 30 marked files and 15 marked groups; at exactly 30 there is no
+    ''' cap, so no buy prompt, and all of them are deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub TrialCapsActionsAt30FilesAnd15Groups()
+        Using fx As New ScanFixture
+            For i As Integer = 1 To 48
+                fx.Add("g" & (i Mod 16) & "\f" & i & ".txt", "group " & (i Mod 16))
+            Next
+            fx.Scan()
+            fx.DB.MarkAllExceptOne()
+            Dim files, groups As Integer
+            Dim reader = fx.DB.GetMarkedFilesReader(RegHelper.TrialLimitedFileAction)
+            While reader.Read() : files += 1 : End While
+            reader = fx.DB.GetMarkedDuplicateGroup(15)
+            While reader.Read() : groups += 1 : End While
+            Assert.Equal({32, 30, 16, 15}, {fx.DB.GetNumberOfMarkedFile(), files, fx.DB.GetNumOfMarkedDupeGroup(), groups})
+
+            MarkRows(fx, False, "g0/f16.txt", "g0/f32.txt", "g0/f48.txt")
+            Assert.Equal(-1, RegHelper.CheckFileActionLimit(30))
+            Dim rows As List(Of String) = Run(fx, FileActionForm.enumOpType.OpTypeDel, Options(False))
+            Assert.Equal(18, FilesUnder(fx.Tree).Length)
+            Assert.Equal(3, rows.Count)
+        End Using
+    End Sub
+End Class
