@@ -53,6 +53,13 @@ Public Class SessionTests
     End Sub
 
     <Fact>
+    Public Sub DecliningANewerVersionAsksAgainAboutADayLater()
+        Global.NoClone.My.MySettings.Default.LastCheckUpdate = New Date(2000, 1, 1)
+        CheckUpdate("Version=3.2.06" & vbLf & "Critical=3.2.05" & vbLf & "Detail=Faster scans", False)
+        Assert.InRange(Global.NoClone.My.MySettings.Default.LastCheckUpdate, Now.AddDays(-13).AddMinutes(-1), Now.AddDays(-13))
+    End Sub
+
+    <Fact>
     Public Sub BuyAddressFollowsNoCloneIni()
         Dim ini As String = IO.Path.Combine(Application.StartupPath, "NoClone.ini")
         Try
