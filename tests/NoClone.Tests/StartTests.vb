@@ -1,3 +1,5 @@
+Imports System.Windows.Forms
+
 ''' <summary>
 ''' The shared helpers every screen uses, and the trial start (job 1).
 ''' </summary>
@@ -25,10 +27,18 @@ Public Class StartTests
         Dim regCode As New CRegCode
         Assert.False(regCode.isValRegCode("Someone", "ABCDE-FGHIJ-KLMNO"))
         Assert.False(regCode.isRegistered)
-        Using frm As New RegForm
+        Using frm As New RegForm, guard As New Timer With {.Interval = 1000}
             frm.Show()
             Assert.Contains(" 20 days left", frm.Text)
             Assert.True(frm.lblIntro.Visible)
+            ' The refusal's message box is answered by the timer.
+            AddHandler guard.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
+            guard.Start()
+            frm.txtRegCode1.Text = "Someone Else"
+            frm.txtRegCode2.Text = "12345-67890"
+            frm.cmdOK.PerformClick()
+            Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+            Assert.Equal("ABCDE-FGHIJ-KLMNO", GetSetting("NoClone", "Reg", "RegCode", ""))
         End Using
     End Sub
 
@@ -38,7 +48,7 @@ Public Class StartTests
         Using frm As New RegForm
             frm.Show()
             Assert.True(frm.LblExpired.Visible)
-            Assert.Equal(System.Windows.Forms.DialogResult.Abort, frm.cmdTry.DialogResult)
+            Assert.Equal(DialogResult.Abort, frm.cmdTry.DialogResult)
         End Using
     End Sub
 End Class
