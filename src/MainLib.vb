@@ -243,8 +243,6 @@ ErrHandler:
     ''' Outlook folder path "\\Personal Folders\Inbox", is no file system path and gives False.
     ''' </summary>
     Public Function IsNetworkDrive(ByVal Path As String) As Boolean
-        Dim netTypes() As String = {"nfs", "nfs4", "cifs", "smb3", "smbfs", "ncpfs", "afs", "coda", "ceph", "fuse.sshfs", "fuse.davfs2", "fuse.glusterfs"}
-
         Dim share As String = ""
         If Path.StartsWith("\\") Then
             Dim parts() As String = Path.Substring(2).Split("\"c)
@@ -254,18 +252,32 @@ ErrHandler:
 
         Dim bestLen As Integer = -1
         Dim isNetwork As Boolean = False
-        For Each line As String In IO.File.ReadAllLines("/proc/mounts")
-            ' Fields: source, mount point, type, ...; a space in a name is written as \040.
-            Dim fields() As String = line.Split(" "c)
-            Dim source As String = fields(0).Replace("\040", " ")
-            Dim mountPoint As String = fields(1).Replace("\040", " ")
+        For Each mount As String() In ReadMounts()
+            Dim source As String = mount(0), mountPoint As String = mount(1)
             If share <> "" Then
-                If String.Compare(source, share, True) = 0 AndAlso netTypes.Contains(fields(2)) Then Return True
+                If String.Compare(source, share, True) = 0 AndAlso NetworkFileSystems.Contains(mount(2)) Then Return True
             ElseIf (Path = mountPoint OrElse Path.StartsWith(mountPoint.TrimEnd("/"c) & "/")) AndAlso mountPoint.Length > bestLen Then
                 bestLen = mountPoint.Length
-                isNetwork = netTypes.Contains(fields(2))
+                isNetwork = NetworkFileSystems.Contains(mount(2))
             End If
         Next
         Return isNetwork
+    End Function
+
+    ''' <summary>The file system types of /proc/mounts that are network connections.</summary>
+    Friend ReadOnly NetworkFileSystems() As String = {"nfs", "nfs4", "cifs", "smb3", "smbfs", "ncpfs", "afs", "coda", "ceph", "sshfs", "fuse.sshfs", "fuse.davfs2", "fuse.glusterfs"}
+
+    ''' <summary>
+    ''' This machine's mounts from /proc/mounts, each {source, mount point, type}, with the octal
+    ''' escapes the file writes for blanks and the like (e.g. \040) undone.
+    ''' </summary>
+    Friend Function ReadMounts() As List(Of String())
+        Dim unescape As Func(Of String, String) = Function(s) Text.RegularExpressions.Regex.Replace(s, "\\([0-7]{3})", Function(m) ChrW(Convert.ToInt32(m.Groups(1).Value, 8)))
+        Dim mounts As New List(Of String())
+        For Each line As String In IO.File.ReadAllLines("/proc/mounts")
+            Dim fields() As String = line.Split(" "c)
+            mounts.Add({unescape(fields(0)), unescape(fields(1)), fields(2)})
+        Next
+        Return mounts
     End Function
 End Module

@@ -1,9 +1,9 @@
 ' Stand-in for System.Management (WMI), because WMI is not on this machine and Mono's
 ' ManagementClass.GetInstances throws NotImplementedException. It holds only what SearchPanel calls to
 ' read the Win32_NetworkConnection class: one instance per network file system mounted on this
-' machine (from /proc/mounts), with LocalName the mount point and RemotePath the mounted source
-' (e.g. "srv:/export" or "//srv/share"). A mount point is never a drive letter such as "X:", so the
-' drive-letter lookup finds no share here.
+' machine (MainLib.ReadMounts, from /proc/mounts), with LocalName the mount point and RemotePath the
+' mounted source (e.g. "srv:/export" or "//srv/share"). A mount point is never a drive letter such
+' as "X:", so the drive-letter lookup finds no share here.
 
 Namespace Global.System.Management
 
@@ -29,8 +29,6 @@ Namespace Global.System.Management
     Public Class ManagementClass
         Implements IDisposable
 
-        ' File system types of /proc/mounts that are network connections.
-        Private Shared ReadOnly NetworkFileSystems() As String = {"nfs", "nfs4", "cifs", "smb3", "smbfs", "ncpfs", "afs", "ceph", "sshfs", "fuse.sshfs", "fuse.glusterfs"}
         Private ReadOnly mPath As ManagementPath
 
         Public Sub New(ByVal scope As ManagementScope, ByVal path As ManagementPath, ByVal options As ObjectGetOptions)
@@ -40,21 +38,15 @@ Namespace Global.System.Management
         Public Function GetInstances() As ManagementObjectCollection
             If mPath.RelativePath <> "Win32_NetworkConnection" Then Throw New NotImplementedException(mPath.RelativePath)
             Dim list As New List(Of ManagementObject)
-            For Each line As String In IO.File.ReadAllLines("/proc/mounts")
-                ' source mountpoint type options dump pass; blanks in names are written as \040
-                Dim f() As String = line.Split(" "c)
-                If Array.IndexOf(NetworkFileSystems, f(2)) >= 0 Then
+            For Each mount As String() In Global.NoClone.MainLib.ReadMounts()
+                If Global.NoClone.MainLib.NetworkFileSystems.Contains(mount(2)) Then
                     Dim o As New ManagementObject
-                    o.Properties("LocalName") = Unescape(f(1))
-                    o.Properties("RemotePath") = Unescape(f(0))
+                    o.Properties("LocalName") = mount(1)
+                    o.Properties("RemotePath") = mount(0)
                     list.Add(o)
                 End If
             Next
             Return New ManagementObjectCollection(list)
-        End Function
-
-        Private Shared Function Unescape(ByVal s As String) As String
-            Return Text.RegularExpressions.Regex.Replace(s, "\\([0-7]{3})", Function(m) ChrW(Convert.ToInt32(m.Groups(1).Value, 8)))
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
