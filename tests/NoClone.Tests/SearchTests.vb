@@ -53,13 +53,18 @@ Public Class SearchTests
         End Using
     End Sub
 
+    ''' <summary>Two 4-byte duplicates and two of 3000 bytes.</summary>
+    Private Shared Sub MakeSmallAndBigPairs(ByVal fx As ScanFixture)
+        fx.Add("small1.txt", "tiny")
+        fx.Add("small2.txt", "tiny")
+        fx.Add("big1.txt", New String("x"c, 3000))
+        fx.Add("big2.txt", New String("x"c, 3000))
+    End Sub
+
     <Fact>
     Public Sub SizeLimitsOfTheDefinitionApplyToTheScan()
         Using fx As New ScanFixture
-            fx.Add("small1.txt", "tiny")
-            fx.Add("small2.txt", "tiny")
-            fx.Add("big1.txt", New String("x"c, 3000))
-            fx.Add("big2.txt", New String("x"c, 3000))
+            MakeSmallAndBigPairs(fx)
             fx.Scan(minSize:=2048)
             Assert.Equal(New List(Of String)({"big1.txt", "big2.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).OrderBy(Function(n) n).ToList())
         End Using
@@ -68,10 +73,7 @@ Public Class SearchTests
     <Fact>
     Public Sub FilterOnResultsKeepsFilesWithinTheLimits()
         Using fx As New ScanFixture
-            fx.Add("small1.txt", "tiny")
-            fx.Add("small2.txt", "tiny")
-            fx.Add("big1.txt", New String("x"c, 3000))
-            fx.Add("big2.txt", New String("x"c, 3000))
+            MakeSmallAndBigPairs(fx)
             fx.Scan()
             Assert.Equal(4, fx.Groups().Count)
             Dim filter As New SearchDB.FilterCriteria
