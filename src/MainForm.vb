@@ -206,6 +206,8 @@ Public Class MainForm
             arrPath(j).SearchMaster = True
         Next
         MySearchArgs.PathList = arrPath
+        MySearchArgs.StartDate = Nothing
+        MySearchArgs.EndDate = Nothing
         With mMainSearchPanel.mdlgDefine
             If mMainSearchPanel.mdlgDefine IsNot Nothing Then
                 ' An empty minimum becomes -1 and an empty maximum becomes Long.MaxValue. Together
@@ -229,10 +231,10 @@ Public Class MainForm
                     End If
                 Else
                     If .DateFrom.Checked Then
-                        MySearchArgs.StartDate = CDate(.DateFrom.Text)
+                        MySearchArgs.StartDate = .DateFrom.Value.Date
                     End If
                     If .DateTo.Checked Then
-                        MySearchArgs.EndDate = CDate(.DateTo.Text)
+                        MySearchArgs.EndDate = .DateTo.Value.Date
                     End If
                 End If
             Else
