@@ -228,6 +228,7 @@ Public Class ResultPanel
                 memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, toggleHidden)
 
                 mSrchDB.UpdateFile(cells("FileID").Value, cells("FileName").Value, toggleHidden)
+                dgvResult.EndEdit()
 
                 dgvResult.UpdateCellValue(e.ColumnIndex, e.RowIndex)
             Case "FileName"
