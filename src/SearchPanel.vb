@@ -299,6 +299,7 @@ Skip:
     Public Sub NewSession()
         Try
             lstPath.Items.Clear()
+            lstTarget.Items.Clear()
             gSrchSession.isModified = False
             gSrchSession.WorkingFile = ""
             InitProtectFolders()

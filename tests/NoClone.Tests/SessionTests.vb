@@ -16,6 +16,22 @@ Public Class SessionTests
         Assert.Equal(-1, Global.NoClone.My.MySettings.Default.MaxFileSize)
     End Sub
 
+    ''' <summary>New Session (File menu, and the report's New Search) leaves no folder of the last search.</summary>
+    <Fact>
+    Public Sub NewSessionLeavesNoFolderOfTheLastSearch()
+        Using frm As New Form, panel As New SearchPanel
+            frm.Controls.Add(panel)
+            frm.Show()
+            panel.pnlPaths.Visible = True
+            panel.txtPath.Text = IO.Path.GetTempPath().TrimEnd("/"c)
+            panel.cmdAdd.PerformClick()
+            panel.Button2.PerformClick()
+            Assert.Equal(2, panel.lstPath.Items.Count + panel.lstTarget.Items.Count)
+            panel.NewSession()
+            Assert.Equal(0, panel.lstPath.Items.Count + panel.lstTarget.Items.Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ClearHistoryEmptiesThePathHistory()
         Global.NoClone.My.MySettings.Default.PathListHistory = New Specialized.StringCollection From {"/tmp"}
