@@ -1480,10 +1480,16 @@ Public Class SearchDB
     End Sub
 
     Sub UpdateDupeGroups1(ByRef SrchResult() As DuplicateComparer.FileProp)
+        ' A group is kept only when one of its files is a search target. With no target list every
+        ' file is one.
+        Dim TargetGroups As New List(Of Long)
+        For I As Integer = 0 To SrchResult.Length - 1
+            If SrchResult(I).IsSrchTarget Then TargetGroups.Add(SrchResult(I).SameAs)
+        Next
         For I As Integer = 0 To SrchResult.Length - 1
             ' Only entries with SameAs >= 0 and a nonzero FileID become rows. SameAs is stored as
             ' the group ID.
-            If SrchResult(I).SameAs >= 0 And SrchResult(I).FileID <> 0 Then
+            If SrchResult(I).SameAs >= 0 And SrchResult(I).FileID <> 0 And TargetGroups.Contains(SrchResult(I).SameAs) Then
                 Dim drI As DataRow = FilesDS.Tables("DupeGroups").NewRow
                 drI("DupeGroupID") = SrchResult(I).SameAs
                 drI("FileID") = SrchResult(I).FileID

@@ -38,14 +38,20 @@ Public Class SearchTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Sources a and b, target c: a size group with no target file is left out, and so is the part
+    ''' of a same-size group that the content comparison split off from the target's file.
+    ''' </summary>
     <Fact>
     Public Sub OnlyGroupsWithATargetFileAreKept()
         Using fx As New ScanFixture
-            fx.Add("x\one.txt", "first pair")
-            fx.Add("x\two.txt", "first pair")
-            fx.Add("x\three.txt", "second pair")
-            fx.Add("target\four.txt", "second pair")
-            fx.Scan(sources:={"x"}, targets:={"target"})
+            fx.Add("a\one.txt", "first pair")
+            fx.Add("b\two.txt", "first pair")
+            fx.Add("a\three.txt", "other pair")
+            fx.Add("c\four.txt", "other pair")
+            fx.Add("a\five.txt", "third pair!")
+            fx.Add("b\six.txt", "third pair!")
+            fx.Scan(sources:={"a", "b"}, targets:={"c"})
             Dim rows As List(Of String) = fx.Groups()
             Assert.Equal(2, rows.Count)
             Assert.Contains(rows, Function(r) r.StartsWith("three.txt:"))
