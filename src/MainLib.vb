@@ -32,8 +32,6 @@ Module MainLib
         Dim DontShowTooManyFiles As Short      'Don't show many files message again
     End Structure
 
-    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
-
     Public gUserSettings As tSettings
     Public gHaveScanned As Boolean
     Public gSrchSession As tSrchSession

@@ -3,10 +3,6 @@ Imports System.Runtime.InteropServices
 
 Public Class MemoryHelper
 
-    <DllImport("kernel32.dll", CharSet:=System.Runtime.InteropServices.CharSet.Auto, SetLastError:=True)> _
-    Private Shared Function SetProcessWorkingSetSize(ByVal procHandle As IntPtr, ByVal min As Int32, ByVal max As Int32) As Boolean
-    End Function
-
     Public Shared Sub TrimDownMemory()
         Try
             Dim sp As Process = System.Diagnostics.Process.GetCurrentProcess()
