@@ -1,9 +1,9 @@
 ' Stand-in for System.Diagnostics.Process as the program calls it. Under this machine's Mono,
 ' Process.Start of a document, folder or address never reaches the desktop's opener: Mono tries to
-' run the name as a program and gives up before its xdg-open fallback. Here Start runs programs as
-' they are and hands every other name (file, folder, URL, mailto:) to xdg-open from Debian's
-' xdg-utils. The framework's Process class does the starting, reached through its assembly since
-' this class takes its name in the program.
+' run the name as a program and gives up before its xdg-open fallback. Here Start runs programs
+' (names ending in .exe) as they are and hands every other name (file, folder, URL, mailto:) to
+' xdg-open from Debian's xdg-utils. The framework's Process class does the starting, reached through
+' its assembly since this class takes its name in the program.
 Namespace Global.System.Diagnostics
 
     Public Class Process
@@ -21,7 +21,7 @@ Namespace Global.System.Diagnostics
 
         Public Shared Function Start(ByVal fileName As String, ByVal arguments As String) As Process
             Dim info As New ProcessStartInfo(fileName, arguments)
-            If Not (IO.File.Exists(fileName) AndAlso (fileName.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) OrElse New Mono.Unix.UnixFileInfo(fileName).CanAccess(Mono.Unix.Native.AccessModes.X_OK))) Then
+            If Not (IO.File.Exists(fileName) AndAlso fileName.EndsWith(".exe", StringComparison.OrdinalIgnoreCase)) Then
                 info = New ProcessStartInfo("xdg-open", """" & fileName & """")
             End If
             info.UseShellExecute = False
