@@ -5,7 +5,11 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/NoClone.Tests/NoClone.Tests.vbproj -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
-export MONO_IOMAP=all
+# The tests run with a HOME of their own, removed afterwards: the trial, settings and database of
+# whoever runs them stay as they are.
+export HOME=$(mktemp -d) MONO_IOMAP=all
+unset XDG_CONFIG_HOME XDG_DATA_HOME
+trap 'rm -rf "$HOME"' EXIT
 log=$(mktemp)
 xvfb-run -a mono "$runner" tests/NoClone.Tests/bin/Debug/net48/NoClone.Tests.dll -noshadow -parallel none 2>&1 | tee "$log"
 rc=${PIPESTATUS[0]}
