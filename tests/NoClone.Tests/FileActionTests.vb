@@ -141,21 +141,28 @@ Public Class FileActionTests
     End Sub
 
     ''' <summary>
-    ''' The actions ask about a file only when its date, as ToString shows it, differs from the
-    ''' scanned one: sub-second differences of the stored date do not count.
+    ''' Delete asks about a marked file only when its date differs from the scanned one; No leaves
+    ''' that file in place while the others go.
     ''' </summary>
     <Fact>
-    Public Sub OnlyFilesChangedAfterTheScanCountAsModified()
+    Public Sub OnlyFilesChangedAfterTheScanAreAskedAbout()
         Using fx As New ScanFixture
             ScanAndMark(fx)
             File.SetLastWriteTime(Path.Combine(fx.Tree, "a/y.txt"), Now.AddHours(1))
-            Dim modified As New List(Of String)
-            Dim reader = fx.DB.GetMarkedFilesReader()
-            While reader.Read()
-                Dim file1 As String = Path.Combine(reader("FolderPath"), reader("FileName"))
-                If File.GetLastWriteTime(file1).ToString <> Convert.ToDateTime(reader("ModDate")).ToString Then modified.Add(reader("FileName"))
-            End While
-            Assert.Equal({"y.txt"}, modified)
+            Dim asked As New List(Of String)
+            Dim answer As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler answer.Tick, Sub()
+                                        For Each dlg As FileActionPromptDialog In Windows.Forms.Application.OpenForms.OfType(Of FileActionPromptDialog)().ToList()
+                                            asked.Add(dlg.LabelMsg.Text)
+                                            dlg.ButtonNo.PerformClick()
+                                        Next
+                                    End Sub
+            answer.Start()
+            Run(fx, FileActionForm.enumOpType.OpTypeDel, Options(False))
+            answer.Stop()
+            Assert.Equal(1, asked.Count)
+            Assert.Contains(Path.Combine(fx.Tree, "a/y.txt"), asked(0))
+            Assert.Equal({"a/y.txt", "b/x.txt", "b/y.txt", "c/y.txt"}, FilesUnder(fx.Tree))
         End Using
     End Sub
 

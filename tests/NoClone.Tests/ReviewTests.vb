@@ -7,11 +7,13 @@ Public Class ReviewTests
 
     Private Shared Function DarkPixels(ByVal img As Image) As Integer
         Dim bmp As New Bitmap(img)
+        Dim dark As Integer
         For x As Integer = 0 To bmp.Width - 1
             For y As Integer = 0 To bmp.Height - 1
-                If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then DarkPixels += 1
+                If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then dark += 1
             Next
         Next
+        Return dark
     End Function
 
     <Fact>

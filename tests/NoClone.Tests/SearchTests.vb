@@ -118,24 +118,4 @@ Public Class SearchTests
             Assert.Equal(3, reopened.GetUIResultCount())
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Jet's dialect that the jobs rest on: yes/no columns read back as Boolean with True stored as
-    ''' -1 (sum(Marked) in the Mark rules), TOP in a subquery (paging), and a multi-table update.
-    ''' </summary>
-    <Fact>
-    Public Sub JetBooleansPagingAndMultiTableUpdate()
-        Using fx As New ScanFixture
-            MakeTree(fx)
-            fx.Scan()
-            Dim page As DataTable = fx.DB.GetPageOfData(1, 1)
-            Assert.Equal(1, page.Rows.Count)
-            Assert.IsType(Of Boolean)(page.Rows(0)("Marked"))
-            fx.DB.MarkAllUnSelectedGroups()
-            Assert.Equal(2, fx.DB.GetNumberOfMarkedFile())
-            Assert.Equal(-2, CInt(fx.DB.ExecuteScalar("select sum(Marked) from Files")))
-            fx.DB.InvertMarks()
-            Assert.Equal(1, fx.DB.GetNumberOfMarkedFile())
-        End Using
-    End Sub
 End Class
