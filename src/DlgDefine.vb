@@ -118,7 +118,7 @@ Public Class DlgDefine
     ''' This also fires when LoadSettings or a preset sets the boxes in code, not only on user
     ''' clicks.
     ''' </summary>
-    Private Sub AnyClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFilename.CheckedChanged, chkFilename.CheckedChanged, chkSameFileExt.CheckedChanged, chkFileSize.CheckedChanged, OptFuzzy.CheckedChanged, OptExact.CheckedChanged, ChkDateModified.CheckedChanged
+    Private Sub AnyClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFilename.CheckedChanged, ChkTruncatedFile.CheckedChanged, chkSameFileExt.CheckedChanged, chkFileSize.CheckedChanged, OptFuzzy.CheckedChanged, OptExact.CheckedChanged, ChkDateModified.CheckedChanged
         LabelNotice.Visible = True    ' rescan is needed
         HasChangedDefinition = True
     End Sub
@@ -261,7 +261,9 @@ Public Class DlgDefine
             chkFileSize.Checked = False
             chkFileSize.Enabled = False
         Else
-            chkFileSize.Enabled = True
+            ' Content matching still implies size matching, as in chkFileContent_CheckedChanged.
+            chkFileSize.Enabled = (Not chkFileContent.Checked)
+            If chkFileContent.Checked = True Then chkFileSize.Checked = True
         End If
     End Sub
 
