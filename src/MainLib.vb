@@ -54,16 +54,18 @@ Module MainLib
 
         Dim cnt As Short
         Dim dblFileSize As Double
-        Dim strUnit(3) As Object
+        Dim strUnit(4) As Object
         strUnit(0) = "Bytes"
         strUnit(1) = "KB"
         strUnit(2) = "MB"
         strUnit(3) = "GB"
+        strUnit(4) = "TB"
 
         dblFileSize = FileSize
 
         ' The test is strictly greater, so exactly 1024 stays "1024 Bytes" rather than "1.00 KB".
-        Do While dblFileSize > 1024
+        ' Scaling stops at the last unit, so sizes past 1024 TB stay in TB.
+        Do While dblFileSize > 1024 And cnt < UBound(strUnit)
             dblFileSize = dblFileSize / 1024
             cnt = cnt + 1
         Loop
@@ -126,7 +128,7 @@ Module MainLib
         Dim saveText As String
         Dim tmpVal As Double
 
-        If TypeName(ctrl) = "CommandButton" Then
+        If TypeOf ctrl Is System.Windows.Forms.Button Then
             saveText = ctrl.Text
             For i = 1 To 2
                 ctrl.Text = ""
