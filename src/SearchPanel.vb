@@ -129,8 +129,8 @@ Public Class SearchPanel
     Private Sub AddPath(ByVal IsTarget As Boolean, Optional ByVal sPath As String = "")
         Try
             ' Validation always checks txtPath, even when a dropped sPath is given, so an invalid
-            ' box blocks drag and drop too.
-            If Not Me.ValidateChildren Or Not Validate_txtPath() Then Exit Sub
+            ' box blocks drag and drop too. A dropped sPath is then checked the same way.
+            If Not Me.ValidateChildren Or Not Validate_txtPath() OrElse Not Validate_txtPath(sPath) Then Exit Sub
 
             If sPath = "" Then sPath = txtPath.Text
             Dim strPath As String
@@ -347,12 +347,10 @@ Skip:
     ''' File mode needs an existing directory, while email mode only needs non-empty text. The
     ''' message is resource 1014, then the path, then 1015.
     ''' </summary>
-    Private Function Validate_txtPath() As Boolean
+    Private Function Validate_txtPath(Optional ByVal strPath As String = "") As Boolean
 
-        Dim strPath As String
-
-        strPath = txtPath.Text
-        If (RadFiles.Checked And Not My.Computer.FileSystem.DirectoryExists(strPath)) Or txtPath.Text = "" Then
+        If strPath = "" Then strPath = txtPath.Text
+        If (RadFiles.Checked And Not My.Computer.FileSystem.DirectoryExists(strPath)) Or strPath = "" Then
             ErrMain.SetError(txtPath, MyLoadResString(1014) & strPath & MyLoadResString(1015))
             Return False
         Else
@@ -478,8 +476,9 @@ Skip:
         If gProtectDir Is Nothing Then
             gProtectDir = New Collection
 
-            gProtectDir.Add(System.Environment.SystemDirectory)
-            gProtectDir.Add(My.Computer.FileSystem.SpecialDirectories.ProgramFiles)
+            ' Keyed by the folder with a trailing "\", the form AddPath looks it up in.
+            gProtectDir.Add(System.Environment.SystemDirectory, System.Environment.SystemDirectory & "\")
+            gProtectDir.Add(My.Computer.FileSystem.SpecialDirectories.ProgramFiles, My.Computer.FileSystem.SpecialDirectories.ProgramFiles & "\")
         End If
     End Sub
 
