@@ -97,6 +97,7 @@ Err_Renamed:
 
 Err_Renamed:
         ' A read error counts the same as a missing file, so Load shows the not-found text.
+        FileClose(iFN)
         LoadTips = False
         ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(2061)))
 
