@@ -7,7 +7,7 @@ Public Class ExpHelper
         Try
             If (MsgBox(ex.Message & vbCrLf & vbCrLf & ex.StackTrace & vbNewLine & vbNewLine _
                        & "Do you want to report the error to Contoso Utilities?", _
-                         MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes) Then
+                         MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.Yes) Then
                 Process.Start(Resource.MyLoadResString(5005))
             End If
         Catch exUrl As Exception
