@@ -202,7 +202,7 @@ Skip:
                     If lstPath.Items(x).Tag = "network" Then
                         NetPathCnt += 1
                     End If
-                    If String.Compare(CType(lstPath.Items(x).Text, String), strPath & txtExt.Text, True) = 0 Then
+                    If String.Compare(CType(lstPath.Items(x).Text, String), strExt, True) = 0 Then
                         Exit Sub
                     End If
                 End If

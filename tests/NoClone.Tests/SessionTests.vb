@@ -25,6 +25,7 @@ Public Class SessionTests
             panel.pnlPaths.Visible = True
             panel.txtPath.Text = IO.Path.GetTempPath().TrimEnd("/"c)
             panel.cmdAdd.PerformClick()
+            panel.txtPath.Text = Application.StartupPath
             panel.Button2.PerformClick()
             Assert.Equal(2, panel.lstPath.Items.Count + panel.lstTarget.Items.Count)
             panel.NewSession()
