@@ -34,6 +34,8 @@ Public Class SearchEngine
 #Region "Declarations"
 
     Private mFileType As String
+    ' The file patterns of each folder: those of every search path that reached it.
+    Private mFolderFileTypes As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Private mSearchDB As SearchDB
     Private mOLHelper As OLHelper
 
@@ -176,7 +178,10 @@ Public Class SearchEngine
             If bSubfolder Then
                 DirSearch(sDir, IncludedHidden, IsTarget, True)
             Else
-                If Not mExclFolders.Contains(sDir.ToLower & "\*.*") And Not mExclFolders.Contains(sDir.ToLower) Then mSearchDB.AddFolder(enumSourceType.FileSystem, sDir, IsTarget)
+                If Not mExclFolders.Contains(sDir.ToLower & "\*.*") And Not mExclFolders.Contains(sDir.ToLower) Then
+                    mSearchDB.AddFolder(enumSourceType.FileSystem, sDir, IsTarget)
+                    mFolderFileTypes(sDir) = If(mFolderFileTypes.ContainsKey(sDir), mFolderFileTypes(sDir) & ";", "") & mFileType
+                End If
             End If
 
         End If
@@ -211,6 +216,7 @@ Public Class SearchEngine
                 If IncludedHidden Or Not IncludedHidden And (Not d.Attributes And IO.FileAttributes.Hidden) Or IsRootFolder Then
 
                     mSearchDB.AddFolder(enumSourceType.FileSystem, sDir, IsTarget)
+                    mFolderFileTypes(sDir) = If(mFolderFileTypes.ContainsKey(sDir), mFolderFileTypes(sDir) & ";", "") & mFileType
 
                     'get directory, recursive call to continue searching sub-directory
                     For Each tSearchFolder In System.IO.Directory.GetDirectories(sDir)
@@ -313,8 +319,8 @@ Public Class SearchEngine
             Try
                 thisExcludeFolders = GetFileExclusionList(mExclFolders, thisDiR.Item("FolderPath").ToString.ToLower)
 
-                ' Patterns are separated by semicolons, and surrounding spaces are trimmed.
-                For Each thisFileTypeExp In mFileType.Split(";")
+                ' The folder's patterns are separated by semicolons, and surrounding spaces are trimmed.
+                For Each thisFileTypeExp In mFolderFileTypes(thisDiR.Item("FolderPath")).Split(";")
                     thisFileType = thisFileTypeExp.Trim(" "c)
 
                     ' Directory.GetFiles applies the 8.3 quirk, so a three-character extension

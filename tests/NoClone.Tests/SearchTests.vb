@@ -118,4 +118,23 @@ Public Class SearchTests
             Assert.Equal(3, reopened.GetUIResultCount())
         End Using
     End Sub
+
+    ''' <summary>Folder t searched for *.txt and folder d for *.dat, as two paths of the search panel.</summary>
+    <Fact>
+    Public Sub EachSearchPathKeepsItsOwnFilePattern()
+        Using fx As New ScanFixture
+            fx.Add("t\one.txt", "same text")
+            fx.Add("t\two.txt", "same text")
+            fx.Add("t\three.dat", "same data")
+            fx.Add("d\four.dat", "same data")
+            fx.Add("d\five.dat", "same data")
+            Dim args As New SearchEngine.SearchArgs
+            args.PathList = {New SearchEngine.SearchPath With {.Path = IO.Path.Combine(fx.Tree, "t") & "\*.txt", .Subfolder = True, .SearchMaster = True},
+                             New SearchEngine.SearchPath With {.Path = IO.Path.Combine(fx.Tree, "d") & "\*.dat", .Subfolder = True, .SearchMaster = True}}
+            args.MaxSize = Long.MaxValue
+            Call New SearchSession().DoSearch(New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}, New ComponentModel.DoWorkEventArgs(args))
+            fx.DB.ClearPaging()
+            Assert.Equal(New List(Of String)({"five.dat", "four.dat", "one.txt", "two.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).OrderBy(Function(n) n).ToList())
+        End Using
+    End Sub
 End Class
