@@ -1634,7 +1634,7 @@ Public Class SearchDB
         ' Files that share NTFS index, drive serial and date with a hard-linked member of a group
         ' join that group. Files already in any group are skipped by the left join on null.
         Dim Sql As String = "insert into dupegroups select d2.fileid, d2.dupegroupid " & _
-            "from (select FileID, g.DupeGroupID from " & _
+            "from (select FileID, fj.DupeGroupID from " & _
             "(select f1.NTFSIndexHigh, f1.NTFSIndexLow, f1.NTFSNumofLinks, f1.NTFSDriveSN, f1.moddate, " & _
             "g.DupeGroupID from (select FileID, DupeGroupID from dupegroups) as g, Files f1 " & _
             "where g.FileID=f1.FileID and f1.NTFSIndexHigh>0 and f1.NTFSIndexLow>0 and f1.NTFSNumOfLinks>1) as fj " & _
