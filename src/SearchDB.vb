@@ -1577,7 +1577,8 @@ Public Class SearchDB
 
     Sub UpdateNTFSFileIndex(ByVal FileID As Integer, ByVal IndexHigh As Integer, ByVal IndexLow As Integer, ByVal NumberOfLinks As Integer)
         Dim tblFiles As DataTable = FilesDS.Tables("Files")
-        Dim aRow As DataRow = tblFiles.Rows.Find(FileID)
+        ' The table's key is (FileName, FolderID), so the row is looked up by its FileID column.
+        Dim aRow As DataRow = tblFiles.Select("FileID=" & FileID)(0)
         aRow("NTFSIndexHigh") = IndexHigh
         aRow("NTFSIndexLow") = IndexLow
         aRow("NTFSNumOfLinks") = NumberOfLinks
@@ -1614,9 +1615,11 @@ Public Class SearchDB
         Dim tbl As DataTable = FilesDS.Tables("Files").GetChanges(DataRowState.Modified)
         If Not tbl Is Nothing Then
             mAdpFiles.Update(tbl)
-            ' AcceptChanges marks every row as saved, so the next call does not send the same rows
-            ' again.
-            FilesDS.AcceptChanges()
+            ' Only the Files rows just sent are marked as saved, so the next call does not send them
+            ' again; pending rows of the other tables stay to be written.
+            For Each r As DataRow In FilesDS.Tables("Files").Select("", "", DataViewRowState.ModifiedCurrent)
+                r.AcceptChanges()
+            Next
         End If
 
     End Sub
