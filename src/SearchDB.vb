@@ -1850,7 +1850,7 @@ Public Class SearchDB
                 Dim FileFullPath As String = r("FolderPath") & "\" & r("FileName")
                 Dim fs As FileStream = Nothing
                 Try
-                    fs = New FileStream(FileFullPath, FileMode.Open)
+                    fs = New FileStream(FileFullPath, FileMode.Open, FileAccess.Read)
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
