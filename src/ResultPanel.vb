@@ -10,6 +10,10 @@ Public Class ResultPanel
     ''' These totals are shared by all instances and survive between worker runs.
     ''' </summary>
     Private Shared DupeGroupCount, FileCount, MaxRecoverable As Long
+    ''' <summary>
+    ''' Set when RefreshResult comes while the worker is busy; the refresh runs when that run ends.
+    ''' </summary>
+    Private RefreshPending As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -49,7 +53,11 @@ Public Class ResultPanel
             End If
             lblDupeCount.Text = My.Resources.DialogMessage.DB_GetStat
 
-            BackgroundWorker1.RunWorkerAsync(True)
+            If BackgroundWorker1.IsBusy Then
+                RefreshPending = True
+            Else
+                BackgroundWorker1.RunWorkerAsync(New Object() {True, dgvResult.SelectedRows.Count})
+            End If
         End If
     End Sub
 
@@ -245,7 +253,7 @@ Public Class ResultPanel
         ' marked count catches up on the next run.
         If BackgroundWorker1.IsBusy Then Exit Sub
 
-        BackgroundWorker1.RunWorkerAsync(False)
+        BackgroundWorker1.RunWorkerAsync(New Object() {False, dgvResult.SelectedRows.Count})
 
     End Sub
 
@@ -258,21 +266,17 @@ Public Class ResultPanel
         ' CellValueNeeded.
         memoryCache.Invalidate()
 
-        ' Only a True argument re-reads the three totals. With False, the last values are reused.
-        ' Being Shared, they are common to every ResultPanel.
-        If CBool(e.Argument) Then
+        ' The argument holds whether to re-read the three totals and the grid's selected row count,
+        ' read on the UI thread, as the grid must not be touched from this one. With False, the last
+        ' totals are reused. Being Shared, they are common to every ResultPanel.
+        If CBool(e.Argument(0)) Then
             DupeGroupCount = mSrchDB.GetDupeGroupCount
             FileCount = mSrchDB.GetUIResultCount
             MaxRecoverable = mSrchDB.GetMaxRecoverable
         End If
         ' The marked count comes from gSearchDB, not mSrchDB.
         lNumMarked = gSearchDB.GetNumberOfMarkedFile()
-
-        'This seems to be a hack but no, this is the way to deal with data in multi-thread system.Object is not thread safe - String is.
-        'http://stackoverflow.com/questions/2215965/read-write-to-objects-from-different-threads-in-c-sharp
-        'http://msdn.microsoft.com/en-us/library/ms182424.aspx
-        '<Quote>Do not access non-thread safe objects from a thread different than the one that created it. One object might have different thread affinity than another, meaning that they cannot interact with each other - they cannot call each other's methods or access each other's fields and properties.</Quote>
-        lSelected = dgvResult.SelectedRows.Count
+        lSelected = e.Argument(1)
 
         ' The slot order here must match the indexes read back in ProgressChanged.
         Dim resultArray(4) As Long
@@ -313,5 +317,9 @@ Public Class ResultPanel
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         dgvResult.Refresh()
+        If RefreshPending Then
+            RefreshPending = False
+            RefreshResult(mSrchDB, False)
+        End If
     End Sub
 End Class

@@ -164,4 +164,31 @@ Public Class MarkTests
             Assert.Equal("a.txt b.dat", Marked(fx))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Mark > All except one while the marked count of a check box click still runs: the stats
+    ''' line ends with the new count.
+    ''' </summary>
+    <Fact>
+    Public Sub MarkCommandDuringAClickCountShowsTheNewCount()
+        Using fx As New ScanFixture, frm As New Windows.Forms.Form, panel As New ResultPanel
+            ScanTree(fx)
+            frm.Controls.Add(panel)
+            frm.Show()
+            panel.ShowResult(fx.DB)
+            WaitForCount(panel)
+            panel.UpdateNumOfMarked()
+            fx.DB.MarkAllExceptOne()
+            panel.RefreshResult(fx.DB, False)
+            WaitForCount(panel)
+            Assert.Contains("| 4 marked |", panel.lblDupeCount.Text)
+        End Using
+    End Sub
+
+    Private Shared Sub WaitForCount(ByVal panel As ResultPanel)
+        Dim until As Date = Now.AddSeconds(10)
+        Do While panel.BackgroundWorker1.IsBusy AndAlso Now < until
+            Windows.Forms.Application.DoEvents()
+        Loop
+    End Sub
 End Class
