@@ -11,22 +11,23 @@ Public Class ImageHelper
     Private Shared ThumbnailSize As Integer = 130
 
     Public Shared Function GetResizedThumbnail(ByVal Path As String) As Image
-        Dim FStream As New FileStream(Path, FileMode.Open, FileAccess.Read)
         Dim Ratio As Double
+        Dim MyImg As Image
 
-        Dim MyImg As Image = Image.FromStream(FStream)
-
-        With MyImg
-            ' The longer side becomes ThumbnailSize and the other keeps the aspect ratio, e.g.
-            ' 600x300 gives 130x65; a square falls to Else and gives 130x130.
-            If .Height > .Width Then
-                Ratio = .Width / .Height
-                MyImg = MyImg.GetThumbnailImage(ThumbnailSize * Ratio, ThumbnailSize, Nothing, IntPtr.Zero)
-            Else
-                Ratio = .Height / .Width
-                MyImg = MyImg.GetThumbnailImage(ThumbnailSize, ThumbnailSize * Ratio, Nothing, IntPtr.Zero)
-            End If
-        End With
+        ' The thumbnail is a new image, so the source image and its file are released once it is made.
+        Using FStream As New FileStream(Path, FileMode.Open, FileAccess.Read), Source As Image = Image.FromStream(FStream)
+            With Source
+                ' The longer side becomes ThumbnailSize and the other keeps the aspect ratio, e.g.
+                ' 600x300 gives 130x65; a square falls to Else and gives 130x130.
+                If .Height > .Width Then
+                    Ratio = .Width / .Height
+                    MyImg = .GetThumbnailImage(ThumbnailSize * Ratio, ThumbnailSize, Nothing, IntPtr.Zero)
+                Else
+                    Ratio = .Height / .Width
+                    MyImg = .GetThumbnailImage(ThumbnailSize, ThumbnailSize * Ratio, Nothing, IntPtr.Zero)
+                End If
+            End With
+        End Using
 
         Return MyImg
     End Function

@@ -38,4 +38,21 @@ Public Class ReviewTests
         Dim img As Image = ImageHelper.GetResizedThumbnail(file)
         Assert.Equal(New Size(tw, th), img.Size)
     End Sub
+
+    ''' <summary>
+    ''' After a preview, of a picture or of a file that is no picture, the file is no longer held
+    ''' open, so it can be opened for writing (as on Windows, Mono refuses that while it is open).
+    ''' </summary>
+    <Fact>
+    Public Sub ImageThumbnailLeavesTheFileFree()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "noclone-review-free.bmp")
+        Using bmp As New Bitmap(60, 30)
+            bmp.Save(file, Imaging.ImageFormat.Bmp)
+        End Using
+        ImageHelper.GetResizedThumbnail(file)
+        IO.File.WriteAllText(file, "no picture")
+        Assert.ThrowsAny(Of Exception)(Function() ImageHelper.GetResizedThumbnail(file))
+        IO.File.WriteAllText(file, "")
+        IO.File.Delete(file)
+    End Sub
 End Class
