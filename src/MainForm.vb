@@ -284,7 +284,8 @@ Public Class MainForm
         End If
         ' The result grid stays disabled while the worker fills the database.
         pnlResult.dgvResult.Enabled = False
-        ' RunWorkerAsync throws InvalidOperationException if a search is already running.
+        ' RunWorkerAsync throws InvalidOperationException if a search is already running, so the
+        ' menu and the toolbar start none then.
         MainBgWork.RunWorkerAsync(MySearchArgs)
     End Sub
 
@@ -443,6 +444,8 @@ Public Class MainForm
     End Sub
 
     Private Sub MnuSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuSearch.Click
+        ' A search that runs goes on; it is stopped with the search panel's Cancel.
+        If MainBgWork.IsBusy Then Exit Sub
         mMainSearchPanel.InitSearch()
         OnSearch(sender, e)
     End Sub
@@ -813,6 +816,7 @@ Public Class MainForm
     End Sub
 
     Private Sub tlbMain_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMain.ButtonClick
+        If MainBgWork.IsBusy Then Exit Sub
         mMainSearchPanel.SearchEvent(sender, e)
     End Sub
 

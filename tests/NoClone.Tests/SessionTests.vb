@@ -114,4 +114,27 @@ Public Class SessionTests
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
         Return CStr(GetType(RegHelper).GetMethod("GetTrackingURL", flags).Invoke(Nothing, Nothing)) & CStr(GetType(RegHelper).GetMethod("GetBuyURL", flags).Invoke(Nothing, Nothing))
     End Function
+
+    ''' <summary>File > Search again while a search runs: the running search goes on to its result.</summary>
+    <Fact>
+    Public Sub SearchMenuDuringASearchLetsItFinish()
+        Using fx As New ScanFixture, frm As New MainForm
+            fx.Add("a.txt", "same")
+            fx.Add("b.txt", "same")
+            ' As at start: the window joins the user's database, the search panel holds the folder.
+            Dim data As String = Global.Microsoft.VisualBasic.FileIO.SpecialDirectories.CurrentUserApplicationData
+            IO.File.Copy(IO.Path.Combine(fx.Root, "data", "NoClone.mdb"), IO.Path.Combine(data, "NoClone.mdb"), True)
+            MainLib.gSearchDB = Nothing
+            Environment.SetEnvironmentVariable("windir", IO.Path.Combine(fx.Root, "windows"))
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(MainForm).GetMethod("InitDB", flags).Invoke(frm, Nothing)
+            CType(GetType(MainForm).GetField("mMainSearchPanel", flags).GetValue(frm), SearchPanel).txtPath.Text = fx.Tree
+            frm.MnuSearch.PerformClick()
+            frm.MnuSearch.PerformClick()
+            Do While frm.MainBgWork.IsBusy OrElse frm.pnlResult.BackgroundWorker1.IsBusy
+                Application.DoEvents()
+            Loop
+            Assert.Equal(2, frm.pnlResult.dgvResult.RowCount)
+        End Using
+    End Sub
 End Class
