@@ -319,7 +319,7 @@ Public Class MainForm
 
     ''' <summary>
     ''' Raised after normal completion, cancellation or failure alike. The stored results are shown
-    ''' in every case.
+    ''' in every case, and a failure's error after them.
     ''' </summary>
     Private Sub MainBgWork_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles MainBgWork.RunWorkerCompleted
         pnlResult.ShowResult(mSearchDB)
@@ -334,6 +334,7 @@ Public Class MainForm
         ' Fills the label's format placeholder with the number of errors logged during the search.
         mReportPanel.lblReport.Text = String.Format(mReportPanel.lblReport.Text, AppLogHelper.GetNumOfError)
         mReportPanel.RefreshSearchCriteria()
+        If e.Error IsNot Nothing Then MsgBox(e.Error.Message)
     End Sub
 
     Private Sub OnBack(ByVal sender As Object, ByVal e As System.EventArgs)
