@@ -358,6 +358,8 @@ Public Class MainForm
         If pnlResult.dgvResult.SelectedRows.Count > 0 AndAlso pnlResult.dgvResult.Columns.Contains("FolderPath") Then
             row = pnlResult.dgvResult.SelectedRows(0)
             strFile = CStr(row.Cells("FolderPath").Value & "\" & row.Cells("FileName").Value)
+            ' The thumbnail shown so far is released once another one, or none, replaces it.
+            Dim OldImage As Image = pnlPreview.PicPreview.Image
             If My.Computer.FileSystem.FileExists(strFile) Then
                 ' Extensions are lowercased before lookup. Types not in either list, and missing
                 ' files, clear the preview.
@@ -379,6 +381,7 @@ Public Class MainForm
             Else
                 pnlPreview.PicPreview.Image = Nothing
             End If
+            If OldImage IsNot Nothing AndAlso OldImage IsNot pnlPreview.PicPreview.Image Then OldImage.Dispose()
         End If
     End Sub
 
