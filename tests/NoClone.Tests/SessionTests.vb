@@ -131,7 +131,8 @@ Public Class SessionTests
             CType(GetType(MainForm).GetField("mMainSearchPanel", flags).GetValue(frm), SearchPanel).txtPath.Text = fx.Tree
             frm.MnuSearch.PerformClick()
             frm.MnuSearch.PerformClick()
-            Do While frm.MainBgWork.IsBusy OrElse frm.pnlResult.BackgroundWorker1.IsBusy
+            Dim until As Date = Now.AddSeconds(30)
+            Do While (frm.MainBgWork.IsBusy OrElse frm.pnlResult.BackgroundWorker1.IsBusy) AndAlso Now < until
                 Application.DoEvents()
             Loop
             Assert.Equal(2, frm.pnlResult.dgvResult.RowCount)
