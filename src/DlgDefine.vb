@@ -85,11 +85,12 @@ Public Class DlgDefine
 
 
         'If user has changed definition after scanning, re-scan or refresh 
-        If HasChangedDefinition And gHaveScanned = True Then
+        ' RunWorkerAsync throws InvalidOperationException if MainBgWork is already busy, so no
+        ' rescan starts while a search runs.
+        If HasChangedDefinition And gHaveScanned = True And Not MainForm.MainBgWork.IsBusy Then
             ' Only PostScan is set, and the other fields keep their defaults.
             Dim mMySchArgs = New SearchEngine.SearchArgs
             mMySchArgs.PostScan = True
-            ' RunWorkerAsync throws InvalidOperationException if MainBgWork is already busy.
             MainForm.MainBgWork.RunWorkerAsync(mMySchArgs)
         End If
 
