@@ -379,11 +379,11 @@ Public Class SearchDB
             Parts = FileNamePattern.Split(";"c)
             For i = 0 To Parts.Length - 1
                 ' Patterns are split on ';', quotes are doubled, '*' becomes '%', and then the
-                ' pattern is trimmed. Example: "*.tmp; a*" gives FileName like '%.tmp' or FileName
-                ' like 'a%'.
+                ' pattern is trimmed. Example: "*.tmp; a*" gives (FileName like '%.tmp' or FileName
+                ' like 'a%'), in parentheses so the other criteria hold for every pattern.
                 Parts(i) = "FileName like '" & Parts(i).Replace("'", "''").Replace("*", "%").Trim() & "'"
             Next
-            AuxCrit(AuxCritCount) = String.Join(" or ", Parts)
+            AuxCrit(AuxCritCount) = "(" & String.Join(" or ", Parts) & ")"
             AuxCritCount += 1
         End If
 
@@ -447,7 +447,7 @@ Public Class SearchDB
         If MainCritCount > 0 Then
             ' Any one rescue rule is enough to keep a file, so the rescue terms are joined with
             ' OR.
-            SqlAll &= " where " & String.Join(" or ", MainCrit, 0, MainCritCount) & IIf(mFilter = "", "", " and " & mFilter)
+            SqlAll &= " where (" & String.Join(" or ", MainCrit, 0, MainCritCount) & ")" & IIf(mFilter = "", "", " and " & mFilter)
         Else
             SqlAll &= IIf(mFilter = "", "", " where " & mFilter)
         End If
@@ -495,6 +495,7 @@ Public Class SearchDB
             ' FileIDs 5, 8, 12 leave 8 and 12 marked.
             ExecuteQuery("update Files set Marked=false where FileID in (Select top 1 FileID from DupeGroups where DupeGroupID=" & dr("DupeGroupID") & " order by fileid) ")
         End While
+        Conn.Close()
     End Sub
 
     Sub RescueAllMarkedGroup()
@@ -511,6 +512,7 @@ Public Class SearchDB
             ExecuteQuery("update Files set Marked=false where FileID in (Select top 1 FileID from DupeGroups where DupeGroupID=" & dr("DupeGroupID") & ")")
 
         Loop
+        Conn.Close()
     End Sub
 
     Sub InvertMarks()

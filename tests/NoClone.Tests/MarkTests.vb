@@ -77,6 +77,10 @@ Public Class MarkTests
             fx.DB.Mark(True, 0, 0, 0, False, "*.DAT; c*", False)
             Assert.Equal("b.dat bbbb.dat c.log cc.log", Marked(fx))
             Assert.Equal(4, fx.DB.GetNumberOfMarkedFile())
+            ' The first pattern too stays inside the groups: cz.bin is in none.
+            fx.DB.ClearMarks()
+            fx.DB.Mark(True, 0, 0, 0, False, "c*; *.DAT", False)
+            Assert.Equal(4, fx.DB.GetNumberOfMarkedFile())
         End Using
     End Sub
 
