@@ -1330,34 +1330,36 @@ Public Class SearchDB
         End If
         ' A Date left at Nothing (Date.MinValue) means no bound.
         If Filter.FromDate <> Nothing Then
-            FilterList(FilterCount) = "ModDate>=#" & Filter.FromDate.ToString("dd/MMM/yyyy") & "#"
+            FilterList(FilterCount) = "ModDate>=#" & Filter.FromDate.ToString("dd/MMM/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
             FilterCount += 1
         End If
         If Filter.ToDate <> Nothing Then
             ' One day is added and < is used so the whole ToDate day is included. Example: a
             ' ToDate of 5 Mar gives ModDate < 6 Mar.
-            FilterList(FilterCount) = "ModDate<#" & Filter.ToDate.AddDays(1).ToString("dd/MMM/yyyy") & "#"
+            FilterList(FilterCount) = "ModDate<#" & Filter.ToDate.AddDays(1).ToString("dd/MMM/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
             FilterCount += 1
         End If
         If Filter.UntilDate <> Nothing Then
-            FilterList(FilterCount) = "ModDate>=#" & Filter.UntilDate.ToString("dd/MMM/yyyy") & "#"
+            FilterList(FilterCount) = "ModDate>=#" & Filter.UntilDate.ToString("dd/MMM/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
             FilterCount += 1
         End If
 
+        ' The same-* terms keep files whose value is shared by another file. The count sits in a
+        ' subquery, since the filter is ANDed into the WHERE clause of every later query.
         If Filter.SameFileExt Then
-            FilterList(FilterCount) = "count(Right(filename, len(filename)-extpos))>1"
+            FilterList(FilterCount) = "Right(filename, len(filename)-extpos) in (Select Right(filename, len(filename)-extpos) from Files group by Right(filename, len(filename)-extpos) having count(Right(filename, len(filename)-extpos))>1)"
             FilterCount += 1
         End If
         If Filter.SameFileName Then
-            FilterList(FilterCount) = "count(Left(FileName, ExtPos))>1"
+            FilterList(FilterCount) = "Left(FileName, ExtPos) in (Select Left(FileName, ExtPos) from Files group by Left(FileName, ExtPos) having count(Left(FileName, ExtPos))>1)"
             FilterCount += 1
         End If
         If Filter.SameFileSize Then
-            FilterList(FilterCount) = "count(Filesize)>1"
+            FilterList(FilterCount) = "Filesize in (Select Filesize from Files group by Filesize having count(Filesize)>1)"
             FilterCount += 1
         End If
         If Filter.SameModDate Then
-            FilterList(FilterCount) = "count(ModDate)>1"
+            FilterList(FilterCount) = "ModDate in (Select ModDate from Files group by ModDate having count(ModDate)>1)"
             FilterCount += 1
         End If
 

@@ -137,4 +137,35 @@ Public Class SearchTests
             Assert.Equal(New List(Of String)({"five.dat", "four.dat", "one.txt", "two.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).OrderBy(Function(n) n).ToList())
         End Using
     End Sub
+
+    ''' <summary>The result filter on a Japanese machine by a date bound, then by files sharing a name.</summary>
+    <Fact>
+    Public Sub FilterByDateOnAJapaneseMachineAndBySameName()
+        Using fx As New ScanFixture
+            fx.Add("april.txt", "april", New Date(2024, 4, 1))
+            fx.Add("sub\april.txt", "april", New Date(2024, 4, 1))
+            fx.Add("feb1.txt", "february", New Date(2024, 2, 1))
+            fx.Add("feb2.txt", "february", New Date(2024, 2, 1))
+            fx.Scan()
+            Dim filter As New SearchDB.FilterCriteria
+            filter.MinFileSize = -1
+            filter.MaxFileSize = -1
+            filter.FromDate = New Date(2024, 3, 5)
+            Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
+                fx.DB.BuildFilterExpress(filter)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
+            fx.DB.ClearPaging()
+            Assert.Equal(New List(Of String)({"april.txt", "april.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).ToList())
+            filter.FromDate = Nothing
+            filter.SameFileName = True
+            fx.DB.BuildFilterExpress(filter)
+            fx.DB.ClearPaging()
+            Assert.Equal(2, fx.DB.GetUIResultCount())
+            Assert.Equal(New List(Of String)({"april.txt", "april.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).ToList())
+        End Using
+    End Sub
 End Class
