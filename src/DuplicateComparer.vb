@@ -534,9 +534,9 @@ Public Class DuplicateComparer
                         For i = j + 1 To SrchRstUbound
                             If (SrchResult(j).SameAs <> errRead And
                               ((n = 0 And SrchResult(i).SameAs = NotDupe) Or
-                               (n > 0 And (SrchResult(i).SameAs = -2 Or SrchResult(i).SameAs = j))
+                               (n > 0 And (SrchResult(i).SameAs = -2 Or SrchResult(i).SameAs = j + d))
                                )) AndAlso _
-                               SrchResult(i).size = SrchResult(j).size = SameSizeOnly Then
+                               (Not SameSizeOnly OrElse SrchResult(i).size = SrchResult(j).size) Then
 
                                 If isTolerant Then
 
@@ -548,7 +548,7 @@ Public Class DuplicateComparer
                                     SrchResult(i).SameAs = j + d
                                     SrchResult(j).SameAs = j + d
                                 Else
-                                    If SrchResult(i).SameAs = j Then
+                                    If SrchResult(i).SameAs = j + d Then
                                         fzLeft -= 1
                                         If fzLeft < 0 Or isTolerant = False Then
 
@@ -557,7 +557,7 @@ Public Class DuplicateComparer
                                             SrchResult(i).SameAs = -2 '' temp status
                                             k = 0
                                             For cIdx = SearchIDX To SrchRstUbound
-                                                If SrchResult(cIdx).SameAs = j Then k += 1
+                                                If SrchResult(cIdx).SameAs = j + d Then k += 1
                                             Next
                                             If k <= 1 Then SrchResult(j).SameAs = NotDupe
                                         End If

@@ -168,4 +168,41 @@ Public Class SearchTests
             Assert.Equal(New List(Of String)({"april.txt", "april.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).ToList())
         End Using
     End Sub
+
+    ''' <summary>Writes a file of zeros of the given size, sparse, with byte 1 at diffAt when that is set.</summary>
+    Private Shared Sub AddZeros(ByVal fx As ScanFixture, ByVal name As String, ByVal size As Long, Optional ByVal diffAt As Long = -1)
+        Using fs As New IO.FileStream(IO.Path.Combine(fx.Tree, name), IO.FileMode.Create)
+            fs.SetLength(size)
+            If diffAt >= 0 Then fs.Position = diffAt : fs.WriteByte(1)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Files of 100,000,000 bytes are compared in 500,000-byte chunks. The big files form the second
+    ''' criteria group, after the small pair, and big2 differs from the others in its second chunk only.
+    ''' </summary>
+    <Fact>
+    Public Sub BigFilesDifferingAfterTheFirstChunkAreNotGrouped()
+        Using fx As New ScanFixture
+            fx.Add("small1.txt", "tiny")
+            fx.Add("small2.txt", "tiny")
+            AddZeros(fx, "big1.bin", 100000000)
+            AddZeros(fx, "big2.bin", 100000000, 600000)
+            AddZeros(fx, "big3.bin", 100000000)
+            fx.Scan()
+            Assert.Equal(New List(Of String)({"big1.bin", "big3.bin", "small1.txt", "small2.txt"}), fx.Groups().Select(Function(r) r.Split(":"c)(0)).OrderBy(Function(n) n).ToList())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IncludingTruncatedFilesStillGroupsSameSizeCopies()
+        Using fx As New ScanFixture
+            Global.NoClone.My.MySettings.Default.SameFileSize = False
+            Global.NoClone.My.MySettings.Default.SameIncludeTruncated = True
+            AddZeros(fx, "a.bin", 600000)
+            AddZeros(fx, "b.bin", 600000)
+            fx.Scan()
+            Assert.Equal(2, fx.Groups().Count)
+        End Using
+    End Sub
 End Class
