@@ -424,33 +424,36 @@ Public Class DuplicateComparer
 
         i = 0
 
-        For Each dRow In dtResult.Rows
-            Dim strfullpath As String = dRow("FolderPath") & "\" & dRow("FileName")
-            fs(i) = New FileStream(strfullpath, _
-                                     FileMode.Open, _
-                                    FileAccess.Read, FileShare.Read, 102400)
-            br(i) = New BinaryReader(fs(i))
+        Try
+            For Each dRow In dtResult.Rows
+                Dim strfullpath As String = dRow("FolderPath") & "\" & dRow("FileName")
+                fs(i) = New FileStream(strfullpath, _
+                                         FileMode.Open, _
+                                        FileAccess.Read, FileShare.Read, 102400)
+                br(i) = New BinaryReader(fs(i))
 
-            dRow("DupeGroupID") = NotDupe
-            dRow("Idx") = i
-            i += 1
+                dRow("DupeGroupID") = NotDupe
+                dRow("Idx") = i
+                i += 1
 
 
-        Next
-        d = d + 1
-        fsMaxLen = Math.Ceiling(dtResult.Rows(0)("FileSize") / 102400)
-
-        For inKByte = 1 To fsMaxLen
-            For Each thiRow In dtResult.Rows
-                buf(thiRow("Idx")) = br(thiRow("Idx")).ReadBytes(102400)
             Next
-            CompareFileBuffer1(dtResult, buf, d)
-        Next
+            d = d + 1
+            fsMaxLen = Math.Ceiling(dtResult.Rows(0)("FileSize") / 102400)
 
-        For i = 0 To rowCunt - 1
-            br(i).Close()
-            fs(i).Close()
-        Next
+            For inKByte = 1 To fsMaxLen
+                For Each thiRow In dtResult.Rows
+                    buf(thiRow("Idx")) = br(thiRow("Idx")).ReadBytes(102400)
+                Next
+                CompareFileBuffer1(dtResult, buf, d)
+            Next
+        Finally
+            ' Streams opened before a failure are closed as well.
+            For i = 0 To rowCunt - 1
+                If br(i) IsNot Nothing Then br(i).Close()
+                If fs(i) IsNot Nothing Then fs(i).Close()
+            Next
+        End Try
     End Sub
 
     Public Sub CompareFileRegardlessContent(ByRef SrchResult() As FileProp, ByVal DupeGroupID As Integer)
@@ -465,6 +468,8 @@ Public Class DuplicateComparer
     ''' index + d.
     ''' </summary>
     Public Sub CompFileCnt(ByRef SrchResult() As FileProp, ByVal d As Long, ByVal isTolerant As Boolean, Optional ByVal SameSizeOnly As Boolean = True)
+        Dim fs() As FileStream = {}
+        Dim br() As BinaryReader = {}
         Try
             Dim i As Integer
             Dim SrchRstUbound As Integer = SrchResult.Length - 1
@@ -477,8 +482,6 @@ Public Class DuplicateComparer
             Dim BufferSz As Long
             Dim SearchIDX As Integer = 0
 
-            Dim fs() As FileStream
-            Dim br() As BinaryReader
             ReDim buf(SrchResult.Length)
             ReDim fs(SrchResult.Length)
             ReDim br(SrchResult.Length)
@@ -581,15 +584,20 @@ Public Class DuplicateComparer
 
                 n += 1
             Loop
-            For i = SearchIDX To SrchRstUbound
-                br(i).Close()
-                fs(i).Close()
-            Next
             buf = Nothing
         Catch ex As Exception
-            ' Any failure, such as a file that cannot be opened, is logged. SrchResult keeps
-            ' whatever was set before the failure.
+            ' Any failure, such as a file that cannot be opened or read, is logged, and no file of
+            ' the group is kept as a duplicate, since its comparison did not finish.
             AppLogHelper.LogException(ex)
+            For i As Integer = 0 To SrchResult.Length - 1
+                SrchResult(i).SameAs = NotDupe
+            Next
+        Finally
+            ' Streams opened before a failure are closed as well.
+            For i As Integer = 0 To fs.Length - 1
+                If br(i) IsNot Nothing Then br(i).Close()
+                If fs(i) IsNot Nothing Then fs(i).Close()
+            Next
         End Try
     End Sub
 
