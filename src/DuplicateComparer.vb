@@ -13,7 +13,8 @@ Public Class DuplicateComparer
 
     ''' <summary>
     ''' One file of a criteria group. SameAs is -10 for the unused first slot, -1 before and after a
-    ''' failed compare, -2 for a file leaving a group during one pass, otherwise a group ID.
+    ''' failed compare, below -3 for a file leaving a group during one pass (one value per group it
+    ''' left), otherwise a group ID.
     ''' </summary>
     Public Structure FileProp
         Public Path As String
@@ -479,6 +480,7 @@ Public Class DuplicateComparer
             Dim n As Long
             Dim m As Long
             Dim cIdx As Integer
+            Dim jSameAs As Long
             Dim BufferSz As Long
             Dim SearchIDX As Integer = 0
 
@@ -531,13 +533,14 @@ Public Class DuplicateComparer
 
                 Dim isSameByteArray As Boolean
                 For j = SearchIDX To SrchRstUbound - 1
+                    jSameAs = SrchResult(j).SameAs
                     If SrchResult(j).SameAs <> errRead And
                        ((n = 0 And SrchResult(j).SameAs = NotDupe) Or
                         (n > 0 And SrchResult(j).SameAs <> NotDupe)) Then
                         For i = j + 1 To SrchRstUbound
                             If (SrchResult(j).SameAs <> errRead And
                               ((n = 0 And SrchResult(i).SameAs = NotDupe) Or
-                               (n > 0 And (SrchResult(i).SameAs = -2 Or SrchResult(i).SameAs = j + d))
+                               (n > 0 And ((SrchResult(i).SameAs < errRead And SrchResult(i).SameAs = jSameAs) Or SrchResult(i).SameAs = j + d))
                                )) AndAlso _
                                (Not SameSizeOnly OrElse SrchResult(i).size = SrchResult(j).size) Then
 
@@ -555,9 +558,11 @@ Public Class DuplicateComparer
                                         fzLeft -= 1
                                         If fzLeft < 0 Or isTolerant = False Then
 
-                                            ' Dropped from j's group for this pass. When j is left
-                                            ' alone, j itself becomes NotDupe.
-                                            SrchResult(i).SameAs = -2 '' temp status
+                                            ' Dropped from j's group for this pass, marked with a value
+                                            ' of that group, so it can only pair with files that left
+                                            ' the same group. When j is left alone, j itself becomes
+                                            ' NotDupe.
+                                            SrchResult(i).SameAs = errRead - 1 - (j + d) '' temp status
                                             k = 0
                                             For cIdx = SearchIDX To SrchRstUbound
                                                 If SrchResult(cIdx).SameAs = j + d Then k += 1
@@ -576,10 +581,10 @@ Public Class DuplicateComparer
 
 
                 Next
-                ' -2 lasts for one pass only and is turned back into NotDupe so the file is not
-                ' read again.
+                ' The mark of a dropped file lasts for one pass only and is turned back into NotDupe
+                ' so the file is not read again.
                 For i = SearchIDX To SrchRstUbound
-                    If SrchResult(i).SameAs = -2 Then SrchResult(i).SameAs = NotDupe
+                    If SrchResult(i).SameAs < errRead Then SrchResult(i).SameAs = NotDupe
                 Next
 
                 n += 1

@@ -169,13 +169,17 @@ Public Class SearchTests
         End Using
     End Sub
 
-    ''' <summary>Writes a file of zeros of the given size, sparse, with byte 1 at diffAt when that is set.</summary>
-    Private Shared Sub AddZeros(ByVal fx As ScanFixture, ByVal name As String, ByVal size As Long, Optional ByVal diffAt As Long = -1)
-        Using fs As New IO.FileStream(IO.Path.Combine(fx.Tree, name), IO.FileMode.Create)
+    ''' <summary>Writes a file of zeros of the given size, sparse, with byte 1 at each of the given offsets.</summary>
+    Private Shared Function AddZeros(ByVal fx As ScanFixture, ByVal name As String, ByVal size As Long, ByVal ParamArray ones() As Long) As String
+        Dim full As String = IO.Path.Combine(fx.Tree, name)
+        Using fs As New IO.FileStream(full, IO.FileMode.Create)
             fs.SetLength(size)
-            If diffAt >= 0 Then fs.Position = diffAt : fs.WriteByte(1)
+            For Each offset As Long In ones
+                fs.Position = offset : fs.WriteByte(1)
+            Next
         End Using
-    End Sub
+        Return full
+    End Function
 
     ''' <summary>
     ''' Files of 100,000,000 bytes are compared in 500,000-byte chunks. The big files form the second
@@ -203,6 +207,28 @@ Public Class SearchTests
             AddZeros(fx, "b.bin", 600000)
             fx.Scan()
             Assert.Equal(2, fx.Groups().Count)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' One criteria group of files of 100,000,000 bytes, compared as the scan compares it: a1 and a2 match
+    ''' in the first 500,000-byte chunk, b1 and b2 too; in the second chunk a2 differs from a1 and matches
+    ''' b1 and b2, so a2 must stay apart from both pairs.
+    ''' </summary>
+    <Fact>
+    Public Sub FilesThatDifferedInAnEarlierChunkStayApart()
+        Using fx As New ScanFixture
+            Dim files(3) As DuplicateComparer.FileProp
+            files(0).Path = AddZeros(fx, "a1.bin", 100000000)
+            files(1).Path = AddZeros(fx, "b1.bin", 100000000, 0, 500000)
+            files(2).Path = AddZeros(fx, "b2.bin", 100000000, 0, 500000)
+            files(3).Path = AddZeros(fx, "a2.bin", 100000000, 500000)
+            For i As Integer = 0 To 3
+                files(i).size = 100000000
+                files(i).SameAs = -1
+            Next
+            Call New DuplicateComparer(fx.DB).CompFileCnt(files, 0, False)
+            Assert.Equal(New Long() {-1, 1, 1, -1}, files.Select(Function(f) f.SameAs).ToArray())
         End Using
     End Sub
 End Class
