@@ -332,6 +332,8 @@ Public Class DuplicateComparer
         Dim j As Integer
         Dim idxi, idxj As Integer
         Dim tempDT() As DataRow = dtResult.Select
+        ' Group of each row before this chunk: only rows of one group can match again.
+        Dim before() As Object = Array.ConvertAll(tempDT, Function(r As DataRow) r("DupeGroupID"))
         Dim rowIdx As Integer
 
         Dim bNextEvaluation As Boolean
@@ -345,7 +347,7 @@ Public Class DuplicateComparer
             For j = i + 1 To tempDT.Length - 1
 
                 idxj = tempDT(j)("Idx")
-                If CompareByteArray(buf(idxi), buf(idxj)) = 0 Then
+                If before(idxi) = before(idxj) AndAlso before(idxi) <> NotDupe AndAlso CompareByteArray(buf(idxi), buf(idxj)) = 0 Then
                     bNextEvaluation = True
 
                     ' Null and NotDupe both mean no group yet, so a new ID is taken from d.
@@ -366,6 +368,8 @@ Public Class DuplicateComparer
             Next
 
             If bNextEvaluation = False Then
+                ' Row i matched no row, so it is left out of any group.
+                dtResult.Rows(idxi)("DupeGroupID") = NotDupe
                 i += 1
             Else
                 ' After a match, only rows still Null or NotDupe stay candidates, and the scan
@@ -433,7 +437,8 @@ Public Class DuplicateComparer
                                         FileAccess.Read, FileShare.Read, 102400)
                 br(i) = New BinaryReader(fs(i))
 
-                dRow("DupeGroupID") = NotDupe
+                ' All rows start in one group, d, that the first chunk splits.
+                dRow("DupeGroupID") = d
                 dRow("Idx") = i
                 i += 1
 
