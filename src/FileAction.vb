@@ -27,14 +27,18 @@ Public Class FileAction
 
 
     ''' <summary>
-    ''' The match is character by character, not by path segment. "c:\dest" and "c:\photos\a" give
-    ''' "c:\". "c:\data" and "c:\dat2" give "c:\dat".
+    ''' The match is character by character, cut back to a whole folder name. "c:\dest" and
+    ''' "c:\photos\a" give "c:\". "c:\data" and "c:\dat2" give "c:\". "c:\photos" and "c:\photos\a"
+    ''' give "c:\photos". Folders on different drives give "".
     ''' </summary>
     Private Function GetCommonParentFolder(ByVal Folder1 As String, ByVal Folder2 As String) As String
         Dim i As Integer
         For i = 0 To Math.Min(Folder1.Length, Folder2.Length) - 1
             If Not Folder1(i) = Folder2(i) Then Exit For
         Next
+        If i > 0 AndAlso Not ((i = Folder1.Length OrElse "\/".Contains(Folder1(i))) AndAlso (i = Folder2.Length OrElse "\/".Contains(Folder2(i)))) Then
+            i = Folder1.LastIndexOfAny("\/", i - 1) + 1
+        End If
         If i > 0 Then
             Return Folder1.Substring(0, i)
         Else
@@ -43,20 +47,18 @@ Public Class FileAction
     End Function
 
     ''' <summary>
-    ''' The common prefix is stripped from the longer path, or from Folder2 when the lengths are
-    ''' equal. "c:\dest" and "c:\photos\a" give "photos\a", so the file goes to c:\dest\photos\a.
+    ''' The source folder Folder2 below the common parent. "c:\dest" and "c:\photos\a" give
+    ''' "photos\a", so the file goes to c:\dest\photos\a. With no common parent (another drive) it is
+    ''' Folder2 below its root: "d:\dest" and "c:\photos\a" give "photos\a" as well.
     ''' </summary>
     Private Function GetRelativeFolder(ByVal Folder1 As String, ByVal Folder2 As String) As String
         Dim commonparent As String = GetCommonParentFolder(Folder1, Folder2)
         Dim tempstr As String
 
-        If Folder1.Length > Folder2.Length Then
-            tempstr = Folder1.Replace(commonparent, "")
-        Else
-            tempstr = Folder2.Replace(commonparent, "")
-        End If
+        tempstr = Folder2.Substring(commonparent.Length)
+        If commonparent = "" Then tempstr = tempstr.Substring(Path.GetPathRoot(tempstr).Length)
 
-        If tempstr.StartsWith("\") Then
+        If tempstr.StartsWith("\") Or tempstr.StartsWith("/") Then
             Return tempstr.Substring(1)
         Else
             Return tempstr

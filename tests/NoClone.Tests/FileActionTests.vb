@@ -95,6 +95,27 @@ Public Class FileActionTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The folders below the common parent come from the source whatever the destination: one
+    ''' with a longer path, one whose name starts like "tree", one that shares only the root.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyKeepsTheSourceFoldersBelowTheCommonParent()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            Dim other As String = "/var/tmp/noclone-test-" & Guid.NewGuid().ToString("N")
+            Try
+                For Each dest As String In {Path.Combine(fx.Root, "copies/of/the/duplicates"), Path.Combine(fx.Root, "trash"), other}
+                    Run(fx, FileActionForm.enumOpType.OpTypeCopy, Options(False, dest, True))
+                    Dim below As String = If(dest = other, fx.Tree.Substring(1), "tree")
+                    Assert.Equal({below & "/a/x.txt", below & "/a/y.txt", below & "/c/d/y.txt"}, FilesUnder(dest))
+                Next
+            Finally
+                If Directory.Exists(other) Then Directory.Delete(other, True)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CopyWithoutStructureNamesClashesCopyOf()
         Using fx As New ScanFixture
