@@ -361,9 +361,10 @@ Public Class FileAction
                         End If
                     End If
 
-                    If DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or UnModified Then
+                    If (DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or UnModified) And System.IO.File.Exists(file) Then
                         ' The first accepted file of each group becomes the link source. A
-                        ' modified file the user declined is skipped and never becomes the source.
+                        ' modified file the user declined, or one no longer on disk, is skipped and
+                        ' never becomes the source.
                         If replace Then
                             CopyFromFile = file
                         ElseIf NTFSFileHelper.CanCreateHardLinks(CopyFromFile, file) Then
@@ -417,10 +418,11 @@ Public Class FileAction
             Dim CopyFromFile As String
 
             ' An unmarked file in the group is preferred as the shortcut target. If none is
-            ' returned, the first accepted file in the group becomes the target and is kept.
+            ' returned, or it is no longer on disk, the first accepted file in the group that is
+            ' still there becomes the target and is kept.
             CopyFromFile = mSearchDB.GetOneUnMarkedFiles(dupeGroup)
 
-            If CopyFromFile <> "" Then
+            If System.IO.File.Exists(CopyFromFile) Then
                 replace = False
             End If
 
@@ -445,7 +447,8 @@ Public Class FileAction
                         End If
                     End If
 
-                    If DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or UnModified Then
+                    ' A file no longer on disk is neither the target nor replaced.
+                    If (DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or UnModified) And System.IO.File.Exists(file) Then
                         If replace Then
                             CopyFromFile = file
                         Else

@@ -162,6 +162,29 @@ Public Class FileActionTests
     End Sub
 
     ''' <summary>
+    ''' A file gone since the scan is never the target: in x.txt's group, all marked, the first row
+    ''' is deleted; in y.txt's the unmarked files are. Every file left, or its shortcut, still reads.
+    ''' </summary>
+    <Fact>
+    Public Sub ShortcutsNeverPointToAFileThatIsGone()
+        Using fx As New ScanFixture
+            ScanAndMark(fx)
+            MarkRows(fx, True, "b/x.txt")
+            Dim reader = fx.DB.GetAllFileInDuplicateGroup(fx.DB.GetUIResult(0, 1000).Select("FileName='x.txt'")(0)("DupeGroupID"))
+            reader.Read()
+            File.Delete(Path.Combine(reader("FolderPath"), reader("FileName")))
+            File.Delete(Path.Combine(fx.Tree, "b/y.txt"))
+            File.Delete(Path.Combine(fx.Tree, "c/y.txt"))
+            Run(fx, FileActionForm.enumOpType.optypeShortcut)
+            Dim left() As String = FilesUnder(fx.Tree)
+            Assert.Equal(3, left.Length)
+            For Each f As String In left
+                Assert.Equal(Path.GetFileName(f)(0) & "!", File.ReadAllText(Path.Combine(fx.Tree, f)))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Delete asks about a marked file only when its date differs from the scanned one; No leaves
     ''' that file in place while the others go.
     ''' </summary>
