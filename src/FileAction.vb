@@ -458,10 +458,9 @@ Public Class FileAction
                                 Dim Shell1 As New WshShellClass
                                 ' Create shortcut 
                                 Dim link As WshShortcut
-                                ' The extension is swapped for .lnk, so "c:\a\b.txt" gives
-                                ' "c:\a\b.lnk". A name with no dot makes Substring throw, and that
-                                ' file is logged and skipped.
-                                link = CType(Shell1.CreateShortcut(file.Substring(0, file.LastIndexOf(".")) & ".lnk"), WshShortcut)
+                                ' .lnk is added to the whole name, so "c:\a\b.txt" gives
+                                ' "c:\a\b.txt.lnk" and each file gets a shortcut of its own.
+                                link = CType(Shell1.CreateShortcut(file & ".lnk"), WshShortcut)
                                 link.TargetPath = CopyFromFile
                                 link.Save()
                                 ' The original is deleted only after Save returns, so a failed

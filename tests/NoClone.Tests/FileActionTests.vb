@@ -153,10 +153,10 @@ Public Class FileActionTests
         Using fx As New ScanFixture
             ScanAndMark(fx)
             Run(fx, FileActionForm.enumOpType.optypeShortcut)
-            Assert.Equal({"a/x.lnk", "a/y.lnk", "b/x.txt", "b/y.txt", "c/d/y.lnk", "c/y.txt"}, FilesUnder(fx.Tree))
-            For Each link As String In {"a/x.lnk", "a/y.lnk", "c/d/y.lnk"}
+            Assert.Equal({"a/x.txt.lnk", "a/y.txt.lnk", "b/x.txt", "b/y.txt", "c/d/y.txt.lnk", "c/y.txt"}, FilesUnder(fx.Tree))
+            For Each link As String In {"a/x.txt.lnk", "a/y.txt.lnk", "c/d/y.txt.lnk"}
                 Assert.True(File.GetAttributes(Path.Combine(fx.Tree, link)).HasFlag(FileAttributes.ReparsePoint))
-                Assert.Equal(link.Substring(link.Length - 5, 1) & "!", File.ReadAllText(Path.Combine(fx.Tree, link)))
+                Assert.Equal(link.Substring(link.Length - 9, 1) & "!", File.ReadAllText(Path.Combine(fx.Tree, link)))
             Next
         End Using
     End Sub
