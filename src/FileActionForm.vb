@@ -243,10 +243,6 @@ EndSub:
                     mdlgActionProgress = New DlgFileActionProgress(BackgroundWorker1, enumOpType.OpTypeCopy, CollData)
                     mdlgActionProgress.ShowDialog()
 
-                    If bOpenDestFolder Then
-                        Process.Start(sTo)
-                    End If
-
                 Case enumOpType.OpTypeDel
                     If optRecycleBin.Checked = True Then
                         vDelOption = RecycleOption.SendToRecycleBin
