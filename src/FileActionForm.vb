@@ -427,7 +427,7 @@ EndSub:
     ''' <summary>
     ''' Closing the progress dialog lets its ShowDialog in OKButton_Click return (under Mono a dialog
     ''' disposed inside its own ShowDialog never returns).
-    ''' The completion message is shown on top of this form.
+    ''' The completion message, or the error that stopped the action, is shown on top of this form.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If e.Cancelled Then
@@ -435,9 +435,10 @@ EndSub:
         End If
         AppLogHelper.LogFileActionComplete()
         mdlgActionProgress.Close()
-        Dim dlg As DlgError = New DlgError("File Action Complete")
+        Dim dlg As DlgError = New DlgError(If(e.Error Is Nothing, "File Action Complete", e.Error.Message))
 
         dlg.ShowDialog()
+        dlg.Dispose()
 
     End Sub
 
