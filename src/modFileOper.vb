@@ -137,9 +137,7 @@ ErrHandler:
             Files = Files & vbNullChar
             ' Lists for the shell are null-separated and end in two nulls. Marshalling adds one,
             ' so one more is appended to each list used.
-            If CreateDirStruct Then
-                strThisFileTo = strThisFileTo + vbNullChar
-            End If
+            strThisFileTo = strThisFileTo + vbNullChar
 
             DoFileOper = MySHFileOperation(hwnd, OpCode, Files, strThisFileTo, AllowUndo, CreateDirStruct, RespYesToAll, bCreateFolders)
 
