@@ -52,6 +52,8 @@ Public Class ExportHelper
         Catch ex As Exception
             ExpHelper.ErrorReport(ex)
             If My.Computer.FileSystem.FileExists(timeStampFullPath) Then
+                ' What the failed export left at Path gives way to the earlier file.
+                If My.Computer.FileSystem.FileExists(Path) Then My.Computer.FileSystem.DeleteFile(Path)
                 My.Computer.FileSystem.MoveFile(timeStampFullPath, Path)
             End If
         End Try
