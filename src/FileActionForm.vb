@@ -270,6 +270,7 @@ EndSub:
 
 
             End Select
+            mdlgActionProgress.Dispose()
             ' Set here rather than by the button, so the early exits above keep the form open.
             Me.DialogResult = Windows.Forms.DialogResult.Yes
             Me.Hide()
