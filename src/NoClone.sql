@@ -76,7 +76,7 @@ CREATE TABLE Version (
 INSERT INTO Version (VersionNumber) VALUES ('3.2.5');
 
 -- Saved action queries, run through OleDbCommand with CommandType.StoredProcedure; SqlText is Jet
--- SQL. CreatePaging makes the Paging table that BuildPaging2 fills with the grouped files in
+-- SQL. CreatePaging makes the Paging table that BuildPaging fills with the grouped files in
 -- DupeGroupID order, numbered 1, 2, ... by the autonumber PageNum, for the result grid's pages.
 CREATE TABLE _Procedures (
     Name TEXT PRIMARY KEY,

@@ -725,7 +725,7 @@ Public Class SearchDB
     ''' </summary>
     Public Function GetUIResult(ByVal p As Long, ByVal n As Long) As DataTable
         If Not TableExists("Paging") Then
-            BuildPaging2()
+            BuildPaging()
         End If
 
         Dim Sql As String
@@ -791,7 +791,7 @@ Public Class SearchDB
         End If
     End Function
 
-    Private Sub BuildPaging2()
+    Private Sub BuildPaging()
         Dim Conn As OleDbConnection = ConnectObj()
         Dim Cmd As New OleDbCommand("CreatePaging", Conn)
         Cmd.CommandType = CommandType.StoredProcedure
