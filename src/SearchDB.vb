@@ -324,8 +324,8 @@ Public Class SearchDB
     End Sub
 
     Sub DisposeFileFolderTable()
-        Dim dtFiles As DataTable = FilesDS.Tables("Folders")
-        dtFiles.Rows.Clear()
+        Dim dtFolders As DataTable = FilesDS.Tables("Folders")
+        dtFolders.Rows.Clear()
     End Sub
 
     Sub DeleteAllFoldersToMark()
@@ -769,12 +769,12 @@ Public Class SearchDB
     Private Function TableExists(ByVal TableName As String) As Boolean
         ' In the OLE DB "Tables" schema the restriction slots are catalog, schema, table name and
         ' table type. Only the name is set.
-        Dim y(3) As String
-        y(2) = TableName
+        Dim Restrictions(3) As String
+        Restrictions(2) = TableName
         Dim Schema As DataTable = Nothing
         Dim Conn As OleDbConnection = ConnectObj()
         Try
-            Schema = Conn.GetSchema("Tables", y)
+            Schema = Conn.GetSchema("Tables", Restrictions)
         Catch ex As Exception
             ExpHelper.ErrorReport(ex)
         End Try
