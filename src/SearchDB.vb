@@ -257,14 +257,11 @@ Public Class SearchDB
                 drow("ExtPos") = ExtPos
             End If
 
-            Dim nIndexHigh As Integer = 0
-            Dim nIndexLow As Integer = 0
-            Dim nNumberOfLink As Integer = 0
             ' NTFS fields start at 0. UpdateDupeGroupWithHardLink only considers files whose index
             ' values are above 0, so files whose index has not been read are left out.
-            drow("NTFSIndexHigh") = nIndexHigh
-            drow("NTFSIndexLow") = nIndexLow
-            drow("NTFSNumOfLinks") = nNumberOfLink
+            drow("NTFSIndexHigh") = 0
+            drow("NTFSIndexLow") = 0
+            drow("NTFSNumOfLinks") = 0
 
             drow("IsTarget") = IsTarget
 
