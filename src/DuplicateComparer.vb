@@ -57,7 +57,7 @@ Public Class DuplicateComparer
         Dim idx As Integer = 1
         Dim CompCriteriaID As Integer = 1
         Dim totalInSQL As Long = mSearchDB.GetNumberOfAllSuspectedGroup
-        Dim intElapseInit As Date = Now
+        Dim dElapseInit As Date = Now
         Dim PrevElapse As Integer = -1
 
         Do While bContinue AndAlso Not worker.CancellationPending
@@ -121,30 +121,30 @@ Public Class DuplicateComparer
 
                     Dim strfullpath As String = IO.Path.Combine(rFiles!FolderPath, rFiles!FileName)
                     Dim bIsNTFS As Object = NTFSFileHelper.IsNTFS(strfullpath)
-                    Dim bIsSameFileOnNTFS As Boolean = False
-                    Dim cFileId As Int32, fIx As Int32
-                    Dim volSN, FSize As Int32
+                    Dim bKeepFile As Boolean = False
+                    Dim driveSN As Int32, indexLow As Int32
+                    Dim indexHigh, numberOfLinks As Int32
                     If bIsNTFS Then
-                        NTFSFileHelper.GetFileUniqueIndex(strfullpath, volSN, fIx, FSize, cFileId)
-                        ' Volume serial, file index and file ID together identify one NTFS file,
+                        NTFSFileHelper.GetFileUniqueIndex(strfullpath, indexHigh, indexLow, numberOfLinks, driveSN)
+                        ' File index halves and drive serial together identify one NTFS file,
                         ' so two paths with the same key are links to the same data and only the
                         ' first is kept.
-                        ntfsID = volSN.ToString & "-" & fIx.ToString & "-" & cFileId.ToString
+                        ntfsID = indexHigh.ToString & "-" & indexLow.ToString & "-" & driveSN.ToString
 
-                        If PostScan = False Then mSearchDB.UpdateNTFSFileIndex2(rFiles!FileID, volSN, fIx, FSize, cFileId)
+                        If PostScan = False Then mSearchDB.UpdateNTFSFileIndex2(rFiles!FileID, indexHigh, indexLow, numberOfLinks, driveSN)
 
                         ' A True flag means the file is kept. A key of 0-0-0 is neither recorded
                         ' nor added to the group.
                         If alNTFSFID.Contains(ntfsID) = False And ntfsID <> "0-0-0" Then
                             alNTFSFID.Add(ntfsID)
-                            bIsSameFileOnNTFS = True
+                            bKeepFile = True
                         End If
                     Else
-                        bIsSameFileOnNTFS = True
+                        bKeepFile = True
                     End If
 
 
-                    If bIsSameFileOnNTFS Then
+                    If bKeepFile Then
                         ' Grow the array unless slot 0 still holds the -10 placeholder.
                         If FileValues.Length <> 1 Or (FileValues(0).SameAs <> -10 And FileValues.Length = 1) Then
                             Array.Resize(FileValues, FileValues.Length + 1)
@@ -184,7 +184,7 @@ Public Class DuplicateComparer
                         End Try
 
                         ''-Esitimate how long left based on how many percents left
-                        Dim elapseFromStart As TimeSpan = Now - intElapseInit
+                        Dim elapseFromStart As TimeSpan = Now - dElapseInit
                         ' Remaining time is elapsed / percent done * percent left. Example: 60 s
                         ' at 20% gives 60 / 20 * 80 = 240 s.
                         Dim est As Long = CLng(elapseFromStart.TotalSeconds)
