@@ -618,10 +618,10 @@ Public Class DuplicateComparer
     Private Function GetBufferSz(ByRef Sz As Long) As Long
         On Error Resume Next
 
-        If 10 * &H989680 > Sz Then       '' 100 Mega
+        If 100000000 > Sz Then       '' 100 Mega
             Return Sz
         Else      '' 
-            Return &H7A120     '' 500K
+            Return StdBufferSz     '' 500K
         End If
 
     End Function
