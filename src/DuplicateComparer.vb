@@ -41,7 +41,7 @@ Public Class DuplicateComparer
     ''' 1. Update NTFSFileIndex table AllSearchFiles -> DestIDs based on the NTFS file comparison
     ''' 2. Update NTFSFileIndex table Remove reduntant rows that has a match in AllSearchFiles->DestID field
     ''' 3. Update DupeGroupID of the files that should be deleted due to NTFS file link criterion</param>
-    Public Sub CompareAllFileContents3(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal PostScan As Boolean, Optional e As System.ComponentModel.DoWorkEventArgs = Nothing)
+    Public Sub CompareAllSuspectedGroups(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal PostScan As Boolean, Optional e As System.ComponentModel.DoWorkEventArgs = Nothing)
         ' Rows are read in batches and gathered per DupeCriteriaID. Each group is compared when
         ' the ID changes and again at the end of the batch, then written with UpdateDupeGroups1.
         Dim thisProgress As Long = 0
@@ -327,7 +327,7 @@ Public Class DuplicateComparer
     ''' <summary>
     ''' Buffers are reached through the Idx column, not row position.
     ''' </summary>
-    Private Sub CompareFileBuffer1(ByRef dtResult As DataTable, ByRef buf As Byte()(), ByRef d As Long)
+    Private Sub CompareFileBufferByIdx(ByRef dtResult As DataTable, ByRef buf As Byte()(), ByRef d As Long)
         Dim i As Integer
         Dim j As Integer
         Dim idxi, idxj As Integer
@@ -451,7 +451,7 @@ Public Class DuplicateComparer
                 For Each thiRow In dtResult.Rows
                     buf(thiRow("Idx")) = br(thiRow("Idx")).ReadBytes(102400)
                 Next
-                CompareFileBuffer1(dtResult, buf, d)
+                CompareFileBufferByIdx(dtResult, buf, d)
             Next
         Finally
             ' Streams opened before a failure are closed as well.

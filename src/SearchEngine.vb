@@ -483,7 +483,7 @@ Public Class SearchSession
 
             Dim mFindDupe As DuplicateComparer = New DuplicateComparer(gSearchDB)
 
-            mFindDupe.CompareAllFileContents3(worker, mySearchArgs.PostScan, e)
+            mFindDupe.CompareAllSuspectedGroups(worker, mySearchArgs.PostScan, e)
 
             mFindDupe = Nothing
 
