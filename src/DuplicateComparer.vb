@@ -41,7 +41,7 @@ Public Class DuplicateComparer
     ''' 1. Update NTFSFileIndex table AllSearchFiles -> DestIDs based on the NTFS file comparison
     ''' 2. Update NTFSFileIndex table Remove reduntant rows that has a match in AllSearchFiles->DestID field
     ''' 3. Update DupeGroupID of the files that should be deleted due to NTFS file link criterion</param>
-    Public Sub CompareAllFileContents3(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal PostScan As Boolean, Optional e As System.ComponentModel.DoWorkEventArgs = Nothing)
+    Public Sub CompareAllSuspectedGroups(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal PostScan As Boolean, Optional e As System.ComponentModel.DoWorkEventArgs = Nothing)
         ' Rows are read in batches and gathered per DupeCriteriaID. Each group is compared when
         ' the ID changes and again at the end of the batch, then written with UpdateDupeGroups1.
         Dim thisProgress As Long = 0
@@ -57,7 +57,7 @@ Public Class DuplicateComparer
         Dim idx As Integer = 1
         Dim CompCriteriaID As Integer = 1
         Dim totalInSQL As Long = mSearchDB.GetNumberOfAllSuspectedGroup
-        Dim intElapseInit As Date = Now
+        Dim dElapseInit As Date = Now
         Dim PrevElapse As Integer = -1
 
         Do While bContinue AndAlso Not worker.CancellationPending
@@ -121,30 +121,30 @@ Public Class DuplicateComparer
 
                     Dim strfullpath As String = IO.Path.Combine(rFiles!FolderPath, rFiles!FileName)
                     Dim bIsNTFS As Object = NTFSFileHelper.IsNTFS(strfullpath)
-                    Dim bIsSameFileOnNTFS As Boolean = False
-                    Dim cFileId As Int32, fIx As Int32
-                    Dim volSN, FSize As Int32
+                    Dim bKeepFile As Boolean = False
+                    Dim driveSN As Int32, indexLow As Int32
+                    Dim indexHigh, numberOfLinks As Int32
                     If bIsNTFS Then
-                        NTFSFileHelper.GetFileUniqueIndex(strfullpath, volSN, fIx, FSize, cFileId)
-                        ' Volume serial, file index and file ID together identify one NTFS file,
+                        NTFSFileHelper.GetFileUniqueIndex(strfullpath, indexHigh, indexLow, numberOfLinks, driveSN)
+                        ' File index halves and drive serial together identify one NTFS file,
                         ' so two paths with the same key are links to the same data and only the
                         ' first is kept.
-                        ntfsID = volSN.ToString & "-" & fIx.ToString & "-" & cFileId.ToString
+                        ntfsID = indexHigh.ToString & "-" & indexLow.ToString & "-" & driveSN.ToString
 
-                        If PostScan = False Then mSearchDB.UpdateNTFSFileIndex2(rFiles!FileID, volSN, fIx, FSize, cFileId)
+                        If PostScan = False Then mSearchDB.UpdateNTFSFileIndex2(rFiles!FileID, indexHigh, indexLow, numberOfLinks, driveSN)
 
                         ' A True flag means the file is kept. A key of 0-0-0 is neither recorded
                         ' nor added to the group.
                         If alNTFSFID.Contains(ntfsID) = False And ntfsID <> "0-0-0" Then
                             alNTFSFID.Add(ntfsID)
-                            bIsSameFileOnNTFS = True
+                            bKeepFile = True
                         End If
                     Else
-                        bIsSameFileOnNTFS = True
+                        bKeepFile = True
                     End If
 
 
-                    If bIsSameFileOnNTFS Then
+                    If bKeepFile Then
                         ' Grow the array unless slot 0 still holds the -10 placeholder.
                         If FileValues.Length <> 1 Or (FileValues(0).SameAs <> -10 And FileValues.Length = 1) Then
                             Array.Resize(FileValues, FileValues.Length + 1)
@@ -184,7 +184,7 @@ Public Class DuplicateComparer
                         End Try
 
                         ''-Esitimate how long left based on how many percents left
-                        Dim elapseFromStart As TimeSpan = Now - intElapseInit
+                        Dim elapseFromStart As TimeSpan = Now - dElapseInit
                         ' Remaining time is elapsed / percent done * percent left. Example: 60 s
                         ' at 20% gives 60 / 20 * 80 = 240 s.
                         Dim est As Long = CLng(elapseFromStart.TotalSeconds)
@@ -327,7 +327,7 @@ Public Class DuplicateComparer
     ''' <summary>
     ''' Buffers are reached through the Idx column, not row position.
     ''' </summary>
-    Private Sub CompareFileBuffer1(ByRef dtResult As DataTable, ByRef buf As Byte()(), ByRef d As Long)
+    Private Sub CompareFileBufferByIdx(ByRef dtResult As DataTable, ByRef buf As Byte()(), ByRef d As Long)
         Dim i As Integer
         Dim j As Integer
         Dim idxi, idxj As Integer
@@ -451,7 +451,7 @@ Public Class DuplicateComparer
                 For Each thiRow In dtResult.Rows
                     buf(thiRow("Idx")) = br(thiRow("Idx")).ReadBytes(102400)
                 Next
-                CompareFileBuffer1(dtResult, buf, d)
+                CompareFileBufferByIdx(dtResult, buf, d)
             Next
         Finally
             ' Streams opened before a failure are closed as well.
@@ -618,10 +618,10 @@ Public Class DuplicateComparer
     Private Function GetBufferSz(ByRef Sz As Long) As Long
         On Error Resume Next
 
-        If 10 * &H989680 > Sz Then       '' 100 Mega
+        If 100000000 > Sz Then       '' 100 Mega
             Return Sz
         Else      '' 
-            Return &H7A120     '' 500K
+            Return StdBufferSz     '' 500K
         End If
 
     End Function
