@@ -189,7 +189,7 @@ Public Class MainForm
                 arrPath(i).EntryId = CLng(mMainSearchPanel.lstPath.Items(i).Tag)
             End If
             ' A path searches subfolders when the second column shows resource string 3000.
-            arrPath(i).Subfolder = (mMainSearchPanel.lstPath.Items(i).SubItems(1).Text = Resource.MyLoadResString(3000).ToString())
+            arrPath(i).Subfolder = (mMainSearchPanel.lstPath.Items(i).SubItems(1).Text = Resource.MyLoadResString(Resource.Common_Yes).ToString())
             ' Sources count as masters only when no targets were given. Every target is always a
             ' master.
             arrPath(i).SearchMaster = False Or mMainSearchPanel.lstTarget.Items.Count = 0
@@ -202,7 +202,7 @@ Public Class MainForm
             If arrPath(j).SourceType = SearchEngine.enumSourceType.Emails Then
                 arrPath(j).EntryId = CLng(mMainSearchPanel.lstTarget.Items(j - i).Tag)
             End If
-            arrPath(j).Subfolder = (mMainSearchPanel.lstTarget.Items(j - i).SubItems(1).Text = Resource.MyLoadResString(3000).ToString())
+            arrPath(j).Subfolder = (mMainSearchPanel.lstTarget.Items(j - i).SubItems(1).Text = Resource.MyLoadResString(Resource.Common_Yes).ToString())
             arrPath(j).SearchMaster = True
         Next
         MySearchArgs.PathList = arrPath
@@ -422,7 +422,7 @@ Public Class MainForm
     Private Sub mnuHomepage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHomepage.Click
         Try
             Dim hwnd As IntPtr
-            Dim url As Object = My.Resources.ResourceManager.GetString("str" & 5001)
+            Dim url As Object = My.Resources.ResourceManager.GetString("str" & Resource.IDR_HOMEPAGE)
             hwnd = Me.Handle
             MainLib.NavigateURL(url, hwnd.ToInt32())
         Catch ex As Exception
@@ -433,7 +433,7 @@ Public Class MainForm
     Private Sub mnuSupport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSupport.Click
         Try
             Dim hwnd As IntPtr
-            Dim url As Object = My.Resources.ResourceManager.GetString("str" & 5002)
+            Dim url As Object = My.Resources.ResourceManager.GetString("str" & Resource.IDR_SUPPORT_FORUM)
             hwnd = Me.Handle
             MainLib.NavigateURL(url, hwnd.ToInt32())
         Catch ex As Exception

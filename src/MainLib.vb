@@ -91,9 +91,9 @@ Module MainLib
         Dim Msg1 As String
         Dim Rtn As MsgBoxResult
 
-        Msg1 = Msg & vbCrLf & Resource.MyLoadResString(1324) & Microsoft.VisualBasic.ErrorToString(ErrNum) & Resource.MyLoadResString(4007) & Resource.MyLoadResString(4006) & ErrNum & Resource.MyLoadResString(4008) & vbCrLf & Resource.MyLoadResString(1325) & My.Resources.IDR_EMAIL & Resource.MyLoadResString(1326) & vbCrLf & Resource.MyLoadResString(1327)
+        Msg1 = Msg & vbCrLf & Resource.MyLoadResString(Resource.lib_ReportError_Description) & Microsoft.VisualBasic.ErrorToString(ErrNum) & Resource.MyLoadResString(Resource.Common_openBracket) & Resource.MyLoadResString(Resource.Common_number) & ErrNum & Resource.MyLoadResString(Resource.Common_closeBracket) & vbCrLf & Resource.MyLoadResString(Resource.lib_ReportError_IfErrorPersists) & My.Resources.IDR_EMAIL & Resource.MyLoadResString(Resource.lib_ReportError_ByProvidingAboutInfo) & vbCrLf & Resource.MyLoadResString(Resource.lib_ReportError_VisitSupportWebQ)
 
-        Rtn = MsgBox(Msg1, MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, Resource.MyLoadResString(2000))
+        Rtn = MsgBox(Msg1, MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, Resource.MyLoadResString(Resource.Common_error))
 
     End Sub
     ''' <summary>
@@ -109,7 +109,7 @@ Module MainLib
 
         ' Errors are ignored here, so a failing resource load cannot raise a second error from
         ' inside the handler.
-        Msg = VB6.LoadResString(2000) & " " & errNum & VB6.LoadResString(4003) & " " & ErrMsg & vbCrLf & VB6.LoadResString(1323)
+        Msg = VB6.LoadResString(Resource.Common_error) & " " & errNum & VB6.LoadResString(Resource.Common_colon) & " " & ErrMsg & vbCrLf & VB6.LoadResString(Resource.lib_GenErrHandler_Retry)
         GenErrHandler = MsgBox(Msg, vbCritical + vbAbortRetryIgnore)
 
     End Function
@@ -208,7 +208,7 @@ ErrHandler:
 
         Exit Sub
 ErrHandler:
-        ReportError(Err.Number, VB6.LoadResString(2088))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_NavigateURLError))
 
     End Sub
 
