@@ -126,17 +126,14 @@ Module MainLib
         Dim SaveColor As System.Drawing.Color
         Dim i As Short
         Dim saveText As String
-        Dim tmpVal As Double
 
         If TypeOf ctrl Is System.Windows.Forms.Button Then
             saveText = ctrl.Text
             For i = 1 To 2
                 ctrl.Text = ""
-                tmpVal = 0.5
-                Delay(tmpVal)
+                Delay(0.5)
                 ctrl.Text = saveText
-                tmpVal = 0.5
-                Delay(tmpVal)
+                Delay(0.5)
             Next
         Else
             ' The color is saved once and restored after each cycle, so the control ends as it
@@ -144,11 +141,9 @@ Module MainLib
             SaveColor = ctrl.BackColor
             For i = 1 To 2
                 ctrl.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                tmpVal = 0.5
-                Delay(tmpVal)
+                Delay(0.5)
                 ctrl.BackColor = SaveColor
-                tmpVal = 0.5
-                Delay(tmpVal)
+                Delay(0.5)
             Next
         End If
 
