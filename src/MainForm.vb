@@ -189,7 +189,7 @@ Public Class MainForm
                 arrPath(i).EntryId = CLng(mMainSearchPanel.lstPath.Items(i).Tag)
             End If
             ' A path searches subfolders when the second column shows resource string 3000.
-            arrPath(i).Subfolder = (mMainSearchPanel.lstPath.Items(i).SubItems(1).Text = Resource.MyLoadResString(Resource.Common_Yes).ToString())
+            arrPath(i).Subfolder = (mMainSearchPanel.lstPath.Items(i).SubItems(1).Text = Resource.MyLoadResString(Resource.Common_Yes))
             ' Sources count as masters only when no targets were given. Every target is always a
             ' master.
             arrPath(i).SearchMaster = False Or mMainSearchPanel.lstTarget.Items.Count = 0
@@ -202,7 +202,7 @@ Public Class MainForm
             If arrPath(j).SourceType = SearchEngine.enumSourceType.Emails Then
                 arrPath(j).EntryId = CLng(mMainSearchPanel.lstTarget.Items(j - i).Tag)
             End If
-            arrPath(j).Subfolder = (mMainSearchPanel.lstTarget.Items(j - i).SubItems(1).Text = Resource.MyLoadResString(Resource.Common_Yes).ToString())
+            arrPath(j).Subfolder = (mMainSearchPanel.lstTarget.Items(j - i).SubItems(1).Text = Resource.MyLoadResString(Resource.Common_Yes))
             arrPath(j).SearchMaster = True
         Next
         MySearchArgs.PathList = arrPath
