@@ -41,7 +41,7 @@ Partial Class MainForm
         Me.mnuOpenDefEditor = New System.Windows.Forms.MenuItem
         Me.mnuOpenFolder = New System.Windows.Forms.MenuItem
         Me.mnuFileProperties = New System.Windows.Forms.MenuItem
-        Me.mnuReport = New System.Windows.Forms.MenuItem
+        Me.mnuFilter = New System.Windows.Forms.MenuItem
         Me.MenuItem35 = New System.Windows.Forms.MenuItem
         Me.mnuMark = New System.Windows.Forms.MenuItem
         Me.MnuSmartMarker = New System.Windows.Forms.MenuItem
@@ -190,7 +190,7 @@ Partial Class MainForm
         'MnuReview
         '
         Me.MnuReview.Index = 1
-        Me.MnuReview.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuOpenDefEditor, Me.mnuOpenFolder, Me.mnuFileProperties, Me.mnuReport, Me.MenuItem35})
+        Me.MnuReview.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuOpenDefEditor, Me.mnuOpenFolder, Me.mnuFileProperties, Me.mnuFilter, Me.MenuItem35})
         resources.ApplyResources(Me.MnuReview, "MnuReview")
         '
         'mnuOpen
@@ -213,10 +213,10 @@ Partial Class MainForm
         Me.mnuFileProperties.Index = 3
         resources.ApplyResources(Me.mnuFileProperties, "mnuFileProperties")
         '
-        'mnuReport
+        'mnuFilter
         '
-        Me.mnuReport.Index = 4
-        resources.ApplyResources(Me.mnuReport, "mnuReport")
+        Me.mnuFilter.Index = 4
+        resources.ApplyResources(Me.mnuFilter, "mnuFilter")
         '
         'MenuItem35
         '
@@ -628,7 +628,7 @@ Partial Class MainForm
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolBarButton2 As System.Windows.Forms.ToolBarButton
-    Friend WithEvents mnuReport As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFilter As System.Windows.Forms.MenuItem
     Friend WithEvents dlgExport As System.Windows.Forms.SaveFileDialog
     Friend WithEvents MenuItem21 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem22 As System.Windows.Forms.MenuItem

@@ -635,7 +635,7 @@ Public Class MainForm
         End If
     End Sub
 
-    Private Sub mnuFilter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReport.Click
+    Private Sub mnuFilter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFilter.Click
         OnDefine()
     End Sub
 
