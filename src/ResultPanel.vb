@@ -173,13 +173,13 @@ Public Class ResultPanel
         Dim cells As DataGridViewCellCollection = dgvResult.Rows(e.RowIndex).Cells
         Select Case dgvResult.Columns(e.ColumnIndex).Name
             Case "Marked"
-                Dim toggleHidden As Boolean = CType(e.Value, Boolean)
+                Dim isMarked As Boolean = CType(e.Value, Boolean)
                 ' The cache is updated before the database so the redraw shows the new value
                 ' without a reload.
-                memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, toggleHidden)
+                memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, isMarked)
                 ' UpdateFile takes both name and mark, so the unchanged field is passed through as
                 ' it stands.
-                mSrchDB.UpdateFile(cells("FileID").Value, cells("FileName").Value, toggleHidden)
+                mSrchDB.UpdateFile(cells("FileID").Value, cells("FileName").Value, isMarked)
             Case "FileName"
                 Dim newValue As String = CStr(e.Value)
                 memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, newValue)
@@ -232,10 +232,10 @@ Public Class ResultPanel
         Select Case dgvResult.Columns(e.ColumnIndex).Name
             Case "Marked"
                 dgvResult.Update()
-                Dim toggleHidden As Boolean = CType(cells("Marked").EditedFormattedValue, Boolean)
-                memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, toggleHidden)
+                Dim isMarked As Boolean = CType(cells("Marked").EditedFormattedValue, Boolean)
+                memoryCache.InvalidateCell(e.RowIndex, e.ColumnIndex, isMarked)
 
-                mSrchDB.UpdateFile(cells("FileID").Value, cells("FileName").Value, toggleHidden)
+                mSrchDB.UpdateFile(cells("FileID").Value, cells("FileName").Value, isMarked)
                 dgvResult.EndEdit()
 
                 dgvResult.UpdateCellValue(e.ColumnIndex, e.RowIndex)
