@@ -54,7 +54,7 @@ EndSub:
         Dim lErr As Integer
         Dim sErrMsg As String
         lErr = Err.Number
-        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & 2037)
+        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & Common_MoveFiles_Error)
         ReportError(lErr, sErrMsg)
     End Sub
 
@@ -67,7 +67,7 @@ EndSub:
         Dim lErr As Integer
         Dim sErrMsg As String
         lErr = Err.Number
-        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & 2038)
+        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & Common_CopyFilesError)
         ReportError(lErr, sErrMsg)
     End Sub
 
@@ -81,7 +81,7 @@ EndSub:
         Dim lErr As Integer
         Dim sErrMsg As String
         lErr = Err.Number
-        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & 2039)
+        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & Common_DelFilesError)
         ReportError(lErr, sErrMsg)
     End Sub
 
@@ -100,17 +100,17 @@ EndSub:
 
             If OpType = enumOpType.OpTypeMove Then
                 chkRemoveEmptyDir.Visible = True
-                Me.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1133)
-                chkRemoveEmptyDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1134)
-                chkDirStruct.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1135)
-                chkOpenDestDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1136)
-                lblMsg.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1137)
+                Me.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_MoveFilesCaption)
+                chkRemoveEmptyDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_RemoveEmptyAfterMoving)
+                chkDirStruct.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_MoveWithDirStruct)
+                chkOpenDestDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_OpenDestinationFolderAfterMoving)
+                lblMsg.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_MoveMarkedFile2DesFolderQ)
             Else
                 chkRemoveEmptyDir.Visible = False
                 Me.Text = "Copy files"
-                chkDirStruct.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1138)
-                chkOpenDestDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1139)
-                lblMsg.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1140)
+                chkDirStruct.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_CopyWithDirNStruct)
+                chkOpenDestDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_OpenDestFolderAfterCopying)
+                lblMsg.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_CopyMarkedFiles2DestFolderQ)
             End If
         Else
             If OpType = enumOpType.OpTypeDel Then
@@ -121,10 +121,10 @@ EndSub:
                 chkRemoveEmptyDir.Visible = True
                 fraDel.Visible = True
 
-                Me.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1141)
-                chkRemoveEmptyDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1142)
+                Me.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_DeleteFiles)
+                chkRemoveEmptyDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_RemoveEmptyDirAfterDel)
 
-                lblMsg.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1144)
+                lblMsg.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_SetOpType_DeleteMarkedFilesQ)
             End If
 
             If OpType = enumOpType.OpTypeHardLink Then
@@ -161,7 +161,7 @@ EndSub:
             Dim sErrMsg As String
 
             lErr = Err.Number
-            sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & 2041)
+            sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & Common_CancelButtonClickError)
             ReportError(lErr, sErrMsg)
         End Try
     End Sub
@@ -180,7 +180,7 @@ EndSub:
         Dim lErr As Integer
         Dim sErrMsg As String
         lErr = Err.Number
-        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & 2042)
+        sErrMsg = My.Resources.Resources.ResourceManager.GetString("str" & Common_cmdBrowseClickError)
         ReportError(lErr, sErrMsg)
     End Sub
 	
@@ -205,7 +205,7 @@ EndSub:
                 ' Answering Yes goes on with the path as typed. This method does not create the
                 ' folder itself.
                 If Not IO.Directory.Exists(sTo) Then
-                    If MsgBoxResult.No = MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & 1147), MsgBoxStyle.Question Or MsgBoxStyle.YesNo) Then
+                    If MsgBoxResult.No = MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_OKButton_Click_DestPathNotExistContinueQ), MsgBoxStyle.Question Or MsgBoxStyle.YesNo) Then
                         txtDestination.Focus()
                         Exit Sub
                     End If
@@ -293,31 +293,31 @@ EndSub:
 			Case "Jp"
                 For Each vCtrl In Me.Controls
                     If Not TypeName(vCtrl) = "ListView" And Not TypeName(vCtrl) = "ImageList" And Not TypeName(vCtrl) = "Timer" And Not TypeName(vCtrl) = "Image" And Not TypeName(vCtrl) = "ProgressBar" And Not TypeName(vCtrl) = "Menu" Then
-                        vCtrl.Font = VB6.FontChangeGdiCharSet(vCtrl.Font, CByte(My.Resources.Resources.ResourceManager.GetString("str" & 7000)))
-                        vCtrl.Font = VB6.FontChangeName(vCtrl.Font, My.Resources.Resources.ResourceManager.GetString("str" & 7001))
+                        vCtrl.Font = VB6.FontChangeGdiCharSet(vCtrl.Font, CByte(My.Resources.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
+                        vCtrl.Font = VB6.FontChangeName(vCtrl.Font, My.Resources.Resources.ResourceManager.GetString("str" & Common_JpFont))
                     End If
                 Next vCtrl
 		End Select
 	End Sub
 	
 	Private Sub InitLocale_String()
-        BtnNo.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1148)
+        BtnNo.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_CancelButton)
 
-        chkDirStruct.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1150)
+        chkDirStruct.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_DirectoryNStruct)
 
-        chkOpenDestDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1151)
+        chkOpenDestDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_OpenDestFile)
 
-        chkRemoveEmptyDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1152)
+        chkRemoveEmptyDir.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_MoveEmptuDir)
 
-        cmdBrowse.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1127)
+        cmdBrowse.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_Broswe)
 
-        fraDest.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1155)
+        fraDest.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_Dest)
 
-        OKButton.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1157)
+        OKButton.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_OKButton)
 
-        optDelPermanently.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1158)
+        optDelPermanently.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_DelPermanently)
 
-        optRecycleBin.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1159)
+        optRecycleBin.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmFileOper_InitLocale_RecycleBin)
 
 
     End Sub
