@@ -8,7 +8,7 @@ Public Class ExpHelper
             If (MsgBox(ex.Message & vbCrLf & vbCrLf & ex.StackTrace & vbNewLine & vbNewLine _
                        & "Do you want to report the error to Contoso Utilities?", _
                          MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.Yes) Then
-                Process.Start(Resource.MyLoadResString(5005))
+                Process.Start(Resource.MyLoadResString(Resource.IDR_SUPPORT))
             End If
         Catch exUrl As Exception
             MsgBox(ex.Message & vbCrLf & vbCrLf & ex.StackTrace)

@@ -103,7 +103,7 @@ ErrHandler:
 
         Exit Sub
 ErrHandler:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2078))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_DoCopyFilesError))
 
     End Sub
 
@@ -145,7 +145,7 @@ ErrHandler:
 
         Exit Function
 ErrHandler:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2079))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_DoFileOperError))
 
     End Function
 
@@ -169,7 +169,7 @@ ErrHandler:
 
         Exit Sub
 ErrHandler:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2080))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_DoDelFilesError))
 
     End Sub
     Private Sub RemoveEmptyDir(ByRef RespYesToAll As Boolean, ByRef hwnd As Object)
@@ -179,17 +179,17 @@ ErrHandler:
         Dim strRtn As String
 
         If cnt > 20 Then
-            strRtn = strRtn & My.Resources.ResourceManager.GetString("str" & 1343)
+            strRtn = strRtn & My.Resources.ResourceManager.GetString("str" & modFileOper_RemoveEmptyDir_AndMore)
         End If
 
         ' The summary box appears only when some folder text was collected.
         If strRtn <> "" Then
-            MsgBox(My.Resources.ResourceManager.GetString("str" & 1344) & vbCrLf & vbCrLf & strRtn & vbCrLf & My.Resources.ResourceManager.GetString("str" & 1345) & cnt, MsgBoxStyle.Information)
+            MsgBox(My.Resources.ResourceManager.GetString("str" & modFileOper_RemoveEmptyDir_EmptyDirRemoved) & vbCrLf & vbCrLf & strRtn & vbCrLf & My.Resources.ResourceManager.GetString("str" & modFileOper_RemoveEmptyDir_TotalDir) & cnt, MsgBoxStyle.Information)
         End If
 
         Exit Sub
 ErrHandler:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2081))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_RemoveEmptyDirError))
 
     End Sub
 
@@ -252,13 +252,13 @@ ErrHandler:
         res = SHFileOperation(FileOptions)
         ' Nonzero means failure. The code is still returned unchanged so callers can test it.
         If res Then
-            MsgBox(My.Resources.ResourceManager.GetString("str" & 1346) & Err.LastDllError & vbCrLf & vbCrLf & Err.Description)
+            MsgBox(My.Resources.ResourceManager.GetString("str" & modFileOper_MySHFileOperation) & Err.LastDllError & vbCrLf & vbCrLf & Err.Description)
         End If
         MySHFileOperation = res
 
         Exit Function
 ErrHandler:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2083))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_MySHFileOperationError))
 
     End Function
 
