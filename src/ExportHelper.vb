@@ -25,9 +25,9 @@ Public Class ExportHelper
 
             Select Case ExportType
                 Case EnumExportType.CSV
-                    db.ExportResult(Path, 0)  'CSV
+                    db.ExportResult(Path, EnumExportType.CSV)  'CSV
                 Case EnumExportType.XLS
-                    db.ExportResult(Path, 1)  'XLS
+                    db.ExportResult(Path, EnumExportType.XLS)  'XLS
                 Case EnumExportType.XML
                     Dim dt As Data.DataTable = db.ExportDataTable
                     dt.WriteXml(Path)
