@@ -256,11 +256,11 @@ Public Class FileAction
 
         While selectMarkedFileReader.Read() And Not worker.CancellationPending
             Try
-                Dim file1 As String
-                file1 = My.Computer.FileSystem.CombinePath(CStr(selectMarkedFileReader("FolderPath")), CStr(selectMarkedFileReader("FileName")))
+                Dim filePath As String
+                filePath = My.Computer.FileSystem.CombinePath(CStr(selectMarkedFileReader("FolderPath")), CStr(selectMarkedFileReader("FileName")))
 
                 Dim UnModified As Boolean = True
-                Dim existModDate As Date = GetFileModDate(file1)
+                Dim existModDate As Date = GetFileModDate(filePath)
                 Dim dbModDate As Date = Convert.ToDateTime(selectMarkedFileReader("ModDate"))
 
                 ' Dates are compared through ToString, so only differences that show in the
@@ -269,7 +269,7 @@ Public Class FileAction
                 If existModDate.ToString <> dbModDate.ToString And existModDate <> Nothing Then
                     UnModified = False
                     If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
-                        promptDlg = New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file1))
+                        promptDlg = New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, filePath))
 
                         DeleteAllDialogResult = promptDlg.ShowDialog()
                     End If
@@ -285,19 +285,19 @@ Public Class FileAction
                 ' unmodified file.
                 If DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or UnModified Then
 
-                    If System.IO.File.Exists(file1) Then
-                        My.Computer.FileSystem.DeleteFile(file1, FileIO.UIOption.OnlyErrorDialogs, Recycle)
+                    If System.IO.File.Exists(filePath) Then
+                        My.Computer.FileSystem.DeleteFile(filePath, FileIO.UIOption.OnlyErrorDialogs, Recycle)
                     End If
                     ' The FileId is queued whenever the file is gone afterwards, including files
                     ' that were already missing or were sent to the Recycle Bin.
-                    If Not System.IO.File.Exists(file1) Then
+                    If Not System.IO.File.Exists(filePath) Then
                         FileNotDeleteList.Add(CStr(selectMarkedFileReader("FileId")))
                     End If
                 End If
 
                 Dim ProgressNum As Integer = i / MarkedFilesNum * 100
                 worker.WorkerReportsProgress = True
-                worker.ReportProgress(ProgressNum, String.Format(My.Resources.DialogMessage.FA_Deleting, file1))
+                worker.ReportProgress(ProgressNum, String.Format(My.Resources.DialogMessage.FA_Deleting, filePath))
 
                 i += 1
                 ' Cancellation ends the loop at the next While check. The message is shown from
@@ -352,8 +352,8 @@ Public Class FileAction
                     If existModDate.ToString <> dbModDate.ToString And existModDate <> Nothing Then
                         UnModified = False
                         If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
-                            Dim result As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
-                            DeleteAllDialogResult = result.ShowDialog()
+                            Dim promptDlg As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
+                            DeleteAllDialogResult = promptDlg.ShowDialog()
                         End If
                     Else
                         If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll Then
@@ -437,8 +437,8 @@ Public Class FileAction
                     If existModDate.ToString <> dbModDate.ToString And existModDate <> Nothing Then
                         UnModified = False
                         If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
-                            Dim result As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
-                            DeleteAllDialogResult = result.ShowDialog()
+                            Dim promptDlg As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
+                            DeleteAllDialogResult = promptDlg.ShowDialog()
                         End If
 
                     Else
@@ -455,12 +455,12 @@ Public Class FileAction
                             ' Only marked rows are replaced. The target file and any other
                             ' unmarked files are left in place.
                             If SelectDupeFile("Marked") = True Then
-                                Dim Shell1 As New WshShellClass
+                                Dim oShell As New WshShellClass
                                 ' Create shortcut 
                                 Dim link As WshShortcut
                                 ' .lnk is added to the whole name, so "c:\a\b.txt" gives
                                 ' "c:\a\b.txt.lnk" and each file gets a shortcut of its own.
-                                link = CType(Shell1.CreateShortcut(file & ".lnk"), WshShortcut)
+                                link = CType(oShell.CreateShortcut(file & ".lnk"), WshShortcut)
                                 link.TargetPath = CopyFromFile
                                 link.Save()
                                 ' The original is deleted only after Save returns, so a failed
