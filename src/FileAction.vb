@@ -101,15 +101,15 @@ Public Class FileAction
     End Sub
 
     Public Sub MoveFiles(ByVal DestFolder As String, ByVal CreateDirStruct As Boolean, ByVal chkRemoveEmptyDir As Boolean, ByRef Worker As BackgroundWorker)
-        Dim FileNotMoveList As StringCollection
-        Dim FileNotMoveIdList() As String
+        Dim FileGoneList As StringCollection
+        Dim FileGoneIdList() As String
         Dim selectMarkedFileReader As OleDbDataReader
         Dim MarkedFilesNum As Long = mSearchDB.GetNumberOfMarkedFile
         Dim numFileAction As Integer = RegHelper.CheckFileActionLimit(MarkedFilesNum)
 
         selectMarkedFileReader = mSearchDB.GetMarkedFilesReader(numFileAction)
 
-        FileNotMoveList = New StringCollection
+        FileGoneList = New StringCollection
 
         Dim i As Integer = 1
 
@@ -152,7 +152,7 @@ Public Class FileAction
                 ' source path, whether moved or already missing, has its FileId queued for
                 ' RemoveNonExistence.
                 If Not System.IO.File.Exists(filePath) Then
-                    FileNotMoveList.Add(CStr(selectMarkedFileReader("FileId")))
+                    FileGoneList.Add(CStr(selectMarkedFileReader("FileId")))
                 End If
                 Dim ProgressNum As Integer = i / MarkedFilesNum * 100
                 Worker.WorkerReportsProgress = True
@@ -170,9 +170,9 @@ Public Class FileAction
 
         ' With an empty collection this gives ReDim(-1), a zero-length array, so
         ' RemoveNonExistence still gets a valid argument.
-        ReDim FileNotMoveIdList(FileNotMoveList.Count - 1)
-        FileNotMoveList.CopyTo(FileNotMoveIdList, 0)
-        mSearchDB.RemoveNonExistence(FileNotMoveIdList)
+        ReDim FileGoneIdList(FileGoneList.Count - 1)
+        FileGoneList.CopyTo(FileGoneIdList, 0)
+        mSearchDB.RemoveNonExistence(FileGoneIdList)
     End Sub
 
     ''' <summary>
@@ -239,8 +239,8 @@ Public Class FileAction
     Public Sub DeleteFiles(ByVal Recycle As FileIO.RecycleOption, ByVal chkRemoveEmptyDir As Boolean, ByRef worker As System.ComponentModel.BackgroundWorker)
         Dim DeleteAllDialogResult As FileActionPromptDialog.FileActionDialogResult
         Dim promptDlg As FileActionPromptDialog
-        Dim FileNotDeleteIdList() As String
-        Dim FileNotDeleteList As StringCollection
+        Dim FileGoneIdList() As String
+        Dim FileGoneList As StringCollection
         Dim selectMarkedFileReader As OleDbDataReader
 
         Dim MarkedFilesNum As Long = mSearchDB.GetNumberOfMarkedFile
@@ -250,7 +250,7 @@ Public Class FileAction
 
         selectMarkedFileReader = mSearchDB.GetMarkedFilesReader(numFileAction)
 
-        FileNotDeleteList = New StringCollection
+        FileGoneList = New StringCollection
 
         DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.NotYetAnswered
 
@@ -291,7 +291,7 @@ Public Class FileAction
                     ' The FileId is queued whenever the file is gone afterwards, including files
                     ' that were already missing or were sent to the Recycle Bin.
                     If Not System.IO.File.Exists(filePath) Then
-                        FileNotDeleteList.Add(CStr(selectMarkedFileReader("FileId")))
+                        FileGoneList.Add(CStr(selectMarkedFileReader("FileId")))
                     End If
                 End If
 
@@ -313,9 +313,9 @@ Public Class FileAction
             RemoveEmptyDir(worker)
         End If
 
-        ReDim FileNotDeleteIdList(FileNotDeleteList.Count - 1)
-        FileNotDeleteList.CopyTo(FileNotDeleteIdList, 0)
-        mSearchDB.RemoveNonExistence(FileNotDeleteIdList)
+        ReDim FileGoneIdList(FileGoneList.Count - 1)
+        FileGoneList.CopyTo(FileGoneIdList, 0)
+        mSearchDB.RemoveNonExistence(FileGoneIdList)
     End Sub
 
 
