@@ -30,8 +30,7 @@ Public Class FileActionForm
 
     Public Property FileAction() As FileAction
         Get
-            Dim emptyAction As FileAction
-            FileAction = emptyAction
+            Return Nothing
         End Get
         Set(ByVal Value As FileAction)
 
