@@ -101,15 +101,15 @@ Public Class FileAction
     End Sub
 
     Public Sub MoveFiles(ByVal DestFolder As String, ByVal CreateDirStruct As Boolean, ByVal chkRemoveEmptyDir As Boolean, ByRef Worker As BackgroundWorker)
-        Dim FileNotMoveList As StringCollection
-        Dim FileNotMoveIdList() As String
+        Dim FileGoneList As StringCollection
+        Dim FileGoneIdList() As String
         Dim selectMarkedFileReader As OleDbDataReader
         Dim MarkedFilesNum As Long = mSearchDB.GetNumberOfMarkedFile
         Dim numFileAction As Integer = RegHelper.CheckFileActionLimit(MarkedFilesNum)
 
         selectMarkedFileReader = mSearchDB.GetMarkedFilesReader(numFileAction)
 
-        FileNotMoveList = New StringCollection
+        FileGoneList = New StringCollection
 
         Dim i As Integer = 1
 
@@ -152,7 +152,7 @@ Public Class FileAction
                 ' source path, whether moved or already missing, has its FileId queued for
                 ' RemoveNonExistence.
                 If Not System.IO.File.Exists(filePath) Then
-                    FileNotMoveList.Add(CStr(selectMarkedFileReader("FileId")))
+                    FileGoneList.Add(CStr(selectMarkedFileReader("FileId")))
                 End If
                 Dim ProgressNum As Integer = i / MarkedFilesNum * 100
                 Worker.WorkerReportsProgress = True
@@ -170,9 +170,9 @@ Public Class FileAction
 
         ' With an empty collection this gives ReDim(-1), a zero-length array, so
         ' RemoveNonExistence still gets a valid argument.
-        ReDim FileNotMoveIdList(FileNotMoveList.Count - 1)
-        FileNotMoveList.CopyTo(FileNotMoveIdList, 0)
-        mSearchDB.RemoveNonExistence(FileNotMoveIdList)
+        ReDim FileGoneIdList(FileGoneList.Count - 1)
+        FileGoneList.CopyTo(FileGoneIdList, 0)
+        mSearchDB.RemoveNonExistence(FileGoneIdList)
     End Sub
 
     ''' <summary>
@@ -239,8 +239,8 @@ Public Class FileAction
     Public Sub DeleteFiles(ByVal Recycle As FileIO.RecycleOption, ByVal chkRemoveEmptyDir As Boolean, ByRef worker As System.ComponentModel.BackgroundWorker)
         Dim DeleteAllDialogResult As FileActionPromptDialog.FileActionDialogResult
         Dim promptDlg As FileActionPromptDialog
-        Dim FileNotDeleteIdList() As String
-        Dim FileNotDeleteList As StringCollection
+        Dim FileGoneIdList() As String
+        Dim FileGoneList As StringCollection
         Dim selectMarkedFileReader As OleDbDataReader
 
         Dim MarkedFilesNum As Long = mSearchDB.GetNumberOfMarkedFile
@@ -250,17 +250,17 @@ Public Class FileAction
 
         selectMarkedFileReader = mSearchDB.GetMarkedFilesReader(numFileAction)
 
-        FileNotDeleteList = New StringCollection
+        FileGoneList = New StringCollection
 
         DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.NotYetAnswered
 
         While selectMarkedFileReader.Read() And Not worker.CancellationPending
             Try
-                Dim file1 As String
-                file1 = My.Computer.FileSystem.CombinePath(CStr(selectMarkedFileReader("FolderPath")), CStr(selectMarkedFileReader("FileName")))
+                Dim filePath As String
+                filePath = My.Computer.FileSystem.CombinePath(CStr(selectMarkedFileReader("FolderPath")), CStr(selectMarkedFileReader("FileName")))
 
                 Dim UnModified As Boolean = True
-                Dim existModDate As Date = GetFileModDate(file1)
+                Dim existModDate As Date = GetFileModDate(filePath)
                 Dim dbModDate As Date = Convert.ToDateTime(selectMarkedFileReader("ModDate"))
 
                 ' Dates are compared through ToString, so only differences that show in the
@@ -269,7 +269,7 @@ Public Class FileAction
                 If existModDate.ToString <> dbModDate.ToString And existModDate <> Nothing Then
                     UnModified = False
                     If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
-                        promptDlg = New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file1))
+                        promptDlg = New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, filePath))
 
                         DeleteAllDialogResult = promptDlg.ShowDialog()
                     End If
@@ -285,19 +285,19 @@ Public Class FileAction
                 ' unmodified file.
                 If DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OK Or DeleteAllDialogResult = FileActionPromptDialog.FileActionDialogResult.OKForAll Or UnModified Then
 
-                    If System.IO.File.Exists(file1) Then
-                        My.Computer.FileSystem.DeleteFile(file1, FileIO.UIOption.OnlyErrorDialogs, Recycle)
+                    If System.IO.File.Exists(filePath) Then
+                        My.Computer.FileSystem.DeleteFile(filePath, FileIO.UIOption.OnlyErrorDialogs, Recycle)
                     End If
                     ' The FileId is queued whenever the file is gone afterwards, including files
                     ' that were already missing or were sent to the Recycle Bin.
-                    If Not System.IO.File.Exists(file1) Then
-                        FileNotDeleteList.Add(CStr(selectMarkedFileReader("FileId")))
+                    If Not System.IO.File.Exists(filePath) Then
+                        FileGoneList.Add(CStr(selectMarkedFileReader("FileId")))
                     End If
                 End If
 
                 Dim ProgressNum As Integer = i / MarkedFilesNum * 100
                 worker.WorkerReportsProgress = True
-                worker.ReportProgress(ProgressNum, String.Format(My.Resources.DialogMessage.FA_Deleting, file1))
+                worker.ReportProgress(ProgressNum, String.Format(My.Resources.DialogMessage.FA_Deleting, filePath))
 
                 i += 1
                 ' Cancellation ends the loop at the next While check. The message is shown from
@@ -313,9 +313,9 @@ Public Class FileAction
             RemoveEmptyDir(worker)
         End If
 
-        ReDim FileNotDeleteIdList(FileNotDeleteList.Count - 1)
-        FileNotDeleteList.CopyTo(FileNotDeleteIdList, 0)
-        mSearchDB.RemoveNonExistence(FileNotDeleteIdList)
+        ReDim FileGoneIdList(FileGoneList.Count - 1)
+        FileGoneList.CopyTo(FileGoneIdList, 0)
+        mSearchDB.RemoveNonExistence(FileGoneIdList)
     End Sub
 
 
@@ -352,8 +352,8 @@ Public Class FileAction
                     If existModDate.ToString <> dbModDate.ToString And existModDate <> Nothing Then
                         UnModified = False
                         If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
-                            Dim result As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
-                            DeleteAllDialogResult = result.ShowDialog()
+                            Dim promptDlg As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
+                            DeleteAllDialogResult = promptDlg.ShowDialog()
                         End If
                     Else
                         If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll Then
@@ -437,8 +437,8 @@ Public Class FileAction
                     If existModDate.ToString <> dbModDate.ToString And existModDate <> Nothing Then
                         UnModified = False
                         If DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.NoForAll AndAlso DeleteAllDialogResult <> FileActionPromptDialog.FileActionDialogResult.OKForAll Then
-                            Dim result As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
-                            DeleteAllDialogResult = result.ShowDialog()
+                            Dim promptDlg As New FileActionPromptDialog(String.Format(My.Resources.DialogMessage.FA_WarnFileModified, file))
+                            DeleteAllDialogResult = promptDlg.ShowDialog()
                         End If
 
                     Else
@@ -455,12 +455,12 @@ Public Class FileAction
                             ' Only marked rows are replaced. The target file and any other
                             ' unmarked files are left in place.
                             If SelectDupeFile("Marked") = True Then
-                                Dim Shell1 As New WshShellClass
+                                Dim oShell As New WshShellClass
                                 ' Create shortcut 
                                 Dim link As WshShortcut
                                 ' .lnk is added to the whole name, so "c:\a\b.txt" gives
                                 ' "c:\a\b.txt.lnk" and each file gets a shortcut of its own.
-                                link = CType(Shell1.CreateShortcut(file & ".lnk"), WshShortcut)
+                                link = CType(oShell.CreateShortcut(file & ".lnk"), WshShortcut)
                                 link.TargetPath = CopyFromFile
                                 link.Save()
                                 ' The original is deleted only after Save returns, so a failed
