@@ -58,7 +58,7 @@ Public Class SearchPanel
                     TmpStr = txtPath.Text
                 End If
 
-                FldMain.Description = MyLoadResString(1002)
+                FldMain.Description = MyLoadResString(frmMain_cmdBrowseFolder_Click_SelectFolder)
                 FldMain.SelectedPath = TmpStr
                 FldMain.ShowDialog()
 
@@ -223,8 +223,8 @@ Skip:
                     objPath = lstPath.Items.Add(strExt, SearchSourceIcon.ssiFiles)
                 End If
             End If
-            objPath.SubItems.Add(IIf(chkSubDir.Checked, MyLoadResString(3000).ToString, _
-                    MyLoadResString(3001).ToString))
+            objPath.SubItems.Add(IIf(chkSubDir.Checked, MyLoadResString(Common_Yes).ToString, _
+                    MyLoadResString(Common_No).ToString))
             ' The network test uses sPath, which has no trailing backslash and has not been
             ' swapped to its UNC form.
             If IsNetworkDrive(sPath) Then
@@ -232,7 +232,7 @@ Skip:
             End If
 
             If gProtectDir.Contains(strPath) Then
-                MyMsgBoxNSettings(gUserSettings.DontShowWarnExcludedWin, MyLoadResString(1030), MyLoadResString(1031), frmMyMsgBox.enumIconType.icoTips)
+                MyMsgBoxNSettings(gUserSettings.DontShowWarnExcludedWin, MyLoadResString(frmMain_cmdAdd_Click_ProtectedFolderExcluded), MyLoadResString(frmMain_cmdAdd_Click_ProtectedFolder), frmMyMsgBox.enumIconType.icoTips)
             End If
         Catch ex As Exception
             AppLogHelper.LogException(ex)
@@ -351,7 +351,7 @@ Skip:
 
         If strPath = "" Then strPath = txtPath.Text
         If (RadFiles.Checked And Not My.Computer.FileSystem.DirectoryExists(strPath)) Or strPath = "" Then
-            ErrMain.SetError(txtPath, MyLoadResString(1014) & strPath & MyLoadResString(1015))
+            ErrMain.SetError(txtPath, MyLoadResString(frmMain_cmdAdd_Click_PathNotExistNAdd) & strPath & MyLoadResString(frmMain_cmdAdd_Click_PathNotExistNAdd2))
             Return False
         Else
             If ErrMain.GetError(txtPath) <> "" Then
@@ -365,7 +365,7 @@ Skip:
 
     Private Sub txtExt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtExt.Validating
         If Len(txtExt.Text) = 0 Then
-            ErrMain.SetError(txtExt, MyLoadResString(1013))
+            ErrMain.SetError(txtExt, MyLoadResString(frmMain_cmdAdd_Click_InputFileType))
             ' Cancelling keeps focus in txtExt and makes ValidateChildren in AddPath return False.
             e.Cancel = True
         Else
@@ -466,7 +466,7 @@ Skip:
             ' "C:\Windows\system32" gives "C:\", and the match is case-sensitive.
             If System.Environment.SystemDirectory.Substring(0, 3) = FolderStr Then
                 MyMsgBoxNSettings(gUserSettings.DontShowSrchPersonal,
-                    MyLoadResString(1023), MyLoadResString(1024), frmMyMsgBox.enumIconType.icoTips)
+                    MyLoadResString(frmMain_cmdAdd_Click_RecommendSearch), MyLoadResString(frmMain_cmdAdd_Click_PersonalData), frmMyMsgBox.enumIconType.icoTips)
             End If
         End If
     End Sub
