@@ -186,7 +186,7 @@ Skip:
                         If lstTarget.Items(i).Tag = "network" Then
                             NetPathCnt += 1
                         End If
-                        If String.Compare(CType(lstTarget.Items(i).Text, String), strExt, True) = 0 Then
+                        If String.Compare(lstTarget.Items(i).Text, strExt, True) = 0 Then
                             Exit Sub
                         End If
                     End If
@@ -202,7 +202,7 @@ Skip:
                     If lstPath.Items(x).Tag = "network" Then
                         NetPathCnt += 1
                     End If
-                    If String.Compare(CType(lstPath.Items(x).Text, String), strExt, True) = 0 Then
+                    If String.Compare(lstPath.Items(x).Text, strExt, True) = 0 Then
                         Exit Sub
                     End If
                 End If
