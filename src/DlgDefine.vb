@@ -176,7 +176,7 @@ Public Class DlgDefine
     ''' </summary>
     Private Sub LstPredefined_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstPredefined.SelectedIndexChanged
         Select Case LstPredefined.SelectedIndex
-            Case 0 ' All exact dupe
+            Case DefineType.ExactDupesFiles ' All exact dupe
                 RadDuplicate.Checked = True
                 OptExact.Checked = True
                 chkFileContent.Checked = True
@@ -188,7 +188,7 @@ Public Class DlgDefine
                 ChkTruncatedFile.Checked = False
                 txtMaxSz.Text = ""
                 txtMinSz.Text = ""
-            Case 2 ' large dupe file
+            Case DefineType.LargeDupeFiles ' large dupe file
                 RadDuplicate.Checked = True
                 OptExact.Checked = True
                 chkFileContent.Checked = True
@@ -201,7 +201,7 @@ Public Class DlgDefine
                 ' The Integer is converted to the text "1024".
                 txtMinSz.Text = 1024
                 txtMaxSz.Text = ""
-            Case 3 ' Large files
+            Case DefineType.LargeFiles ' Large files
                 RadDuplicate.Checked = True
                 OptExact.Checked = False
                 chkFileContent.Checked = False
@@ -213,7 +213,7 @@ Public Class DlgDefine
                 ChkTruncatedFile.Checked = False
                 txtMinSz.Text = 1024
                 txtMaxSz.Text = ""
-            Case 1 ' Same name different content
+            Case DefineType.SameNameExactDupeFiles ' Same name different content
                 RadDuplicate.Checked = True
                 OptExact.Checked = True
                 chkFileContent.Checked = False
@@ -225,7 +225,7 @@ Public Class DlgDefine
                 ChkTruncatedFile.Checked = False
                 txtMaxSz.Text = ""
                 txtMinSz.Text = ""
-            Case 4 '0 size file
+            Case DefineType.ZeroSizeFile '0 size file
                 RadDuplicate.Checked = True
                 OptExact.Checked = False
                 chkFileContent.Checked = False
@@ -238,7 +238,7 @@ Public Class DlgDefine
                 ' A maximum of 0 with no minimum keeps only zero-size files.
                 txtMaxSz.Text = "0"
                 txtMinSz.Text = ""
-            Case 5 ' All Files
+            Case DefineType.AllFiles ' All Files
                 RadDuplicate.Checked = True
                 OptExact.Checked = False
                 chkFileContent.Checked = False
