@@ -296,7 +296,7 @@ Public Class DlgDefine
     ''' <summary>
     ''' Both radio buttons share this handler, so exactly one date mode has its controls enabled.
     ''' </summary>
-    Private Sub RadDateRange_CheckedChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadDateRange.CheckedChanged, RadLastDate.CheckedChanged
+    Private Sub RadDateMode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadDateRange.CheckedChanged, RadLastDate.CheckedChanged
         If RadDateRange.Checked = True Then
             DateFrom.Enabled = True
             DateTo.Enabled = True
