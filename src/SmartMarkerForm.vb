@@ -20,20 +20,20 @@ Friend Class SmartMarkerForm
         Me.Close()
         Exit Sub
 Error_Renamed:
-        ReportError(Err.Number, VB6.LoadResString(2041))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_CancelButtonClickError))
     End Sub
 
     Private Sub cmbPattern_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         On Error GoTo Error_Renamed
         Exit Sub
 Error_Renamed:
-        ReportError(Err.Number, VB6.LoadResString(2050))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_cmbPattern_ClickError))
     End Sub
     Private Sub cmdClearMarks_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         On Error GoTo Error_Renamed
         Exit Sub
 Error_Renamed:
-        ReportError(Err.Number, VB6.LoadResString(2051))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_cmdClearMarks_ClickError))
     End Sub
 
     Private Sub cmdClrAll_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -41,7 +41,7 @@ Error_Renamed:
         SelectAllorNone(False)
         Exit Sub
 Error_Renamed:
-        ReportError(Err.Number, VB6.LoadResString(2052))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_error2))
     End Sub
 
     Private Sub cmdGetSelections_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -55,7 +55,7 @@ Error_Renamed:
         Call HTMLHelp_BaseCall(Nothing, sHelpPath, 0, 0)
         Exit Sub
 Error_Renamed:
-        ReportError(Err.Number, VB6.LoadResString(2053))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_cmdHelp_ClickError))
     End Sub
 
     ''' <summary>
@@ -145,7 +145,7 @@ Error_Renamed:
         SelectAllorNone(True)
         Exit Sub
 Error_Renamed:
-        ReportError(Err.Number, VB6.LoadResString(2055))
+        ReportError(Err.Number, VB6.LoadResString(Resource.Common_cmdSelAll_ClickError))
     End Sub
 
     Private Sub frmSmartDel_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -267,8 +267,8 @@ Error_Renamed:
 			Case "Jp"
 				For	Each ctl In Controls
 					If TypeName(ctl) <> "ImageList" And TypeName(ctl) <> "Timer" And TypeName(ctl) <> "Image" And TypeName(ctl) <> "ProgressBar" And TypeName(ctl) <> "Menu" And TypeName(ctl) <> "Line" Then
-                        ctl.Font = VB6.FontChangeGdiCharSet(ctl.Font, VB6.LoadResString(7000))
-                        ctl.Font = VB6.FontChangeName(ctl.Font, VB6.LoadResString(7001))
+                        ctl.Font = VB6.FontChangeGdiCharSet(ctl.Font, VB6.LoadResString(Resource.Common_JpCharSet))
+                        ctl.Font = VB6.FontChangeName(ctl.Font, VB6.LoadResString(Resource.Common_JpFont))
                     End If
                 Next ctl
         End Select
@@ -276,25 +276,25 @@ Error_Renamed:
 
     Private Sub InitLocale_String()
 
-        Me.CancelButton_Renamed.Text = Resource.MyLoadResString(3039)
-        Me.chkSubFolder.Text = Resource.MyLoadResString(1275)
-        Me.LnkClearMarks.Text = Resource.MyLoadResString(1278)
-        Me.cmdMark.Text = Resource.MyLoadResString(1281)
-        Me.Text = Resource.MyLoadResString(1283)
-        Me.Label1.Text = Resource.MyLoadResString(1284)
-        Me.Label4.Text = Resource.MyLoadResString(1289)
-        Me.Label5.Text = Resource.MyLoadResString(1290)
-        Me.Label6.Text = Resource.MyLoadResString(1291)
-        Me.Label8.Text = Resource.MyLoadResString(1293)
+        Me.CancelButton_Renamed.Text = Resource.MyLoadResString(Resource.Common_Close)
+        Me.chkSubFolder.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_SubFolder)
+        Me.LnkClearMarks.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_ClearAll)
+        Me.cmdMark.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_Mark)
+        Me.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_SmartMarking)
+        Me.Label1.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_ByPattern)
+        Me.Label4.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_ByFolder)
+        Me.Label5.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_ByDate)
+        Me.Label6.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_BySize)
+        Me.Label8.Text = Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_ChooseDelOrMove)
 
         Me.lstDate.Items.Clear()
-        Me.lstDate.Items.Add(Resource.MyLoadResString(1380))
-        Me.lstDate.Items.Add(Resource.MyLoadResString(1381))
-        Me.lstDate.Items.Add(Resource.MyLoadResString(1382))
+        Me.lstDate.Items.Add(Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_Unspecified))
+        Me.lstDate.Items.Add(Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_NewerFile))
+        Me.lstDate.Items.Add(Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_OlderFile))
         Me.lstSize.Items.Clear()
-        Me.lstSize.Items.Add(Resource.MyLoadResString(1380))
-        Me.lstSize.Items.Add(Resource.MyLoadResString(1383))
-        Me.lstSize.Items.Add(Resource.MyLoadResString(1384))
+        Me.lstSize.Items.Add(Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_Unspecified))
+        Me.lstSize.Items.Add(Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_LargerFile))
+        Me.lstSize.Items.Add(Resource.MyLoadResString(Resource.frmSmartDel_InitLocale_SmallerFile))
 
     End Sub
 
