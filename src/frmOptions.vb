@@ -10,7 +10,7 @@ Friend Class frmOptions
 		Exit Sub
 		
 ErrHandler: 
-		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & 2041))
+		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & Common_CancelButtonClickError))
 		
 	End Sub
 	
@@ -22,9 +22,9 @@ ErrHandler:
 		
 		' Filters are description and pattern pairs separated by null characters and ended by two
 		' nulls, the layout the Win32 file dialog expects.
-		sFilters = My.Resources.Resources.ResourceManager.GetString("str" & 6003) & vbNullChar & "*.exe" & vbNullChar & My.Resources.Resources.ResourceManager.GetString("str" & 6001) & vbNullChar & "*.*" & vbNullChar & vbNullChar
+		sFilters = My.Resources.Resources.ResourceManager.GetString("str" & Common_Executables) & vbNullChar & "*.exe" & vbNullChar & My.Resources.Resources.ResourceManager.GetString("str" & Common_AllFiles) & vbNullChar & "*.*" & vbNullChar & vbNullChar
 		sDefExtension = "EXE" & vbNullChar & vbNullChar
-		sDlgTitle = My.Resources.Resources.ResourceManager.GetString("str" & 1216)
+		sDlgTitle = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_cmdBrowse_Click_DefaultEditor)
 		sDefFilename = gUserSettings.DefaultEditor & Space(1024) & vbNullChar & vbNullChar
 		sInitDir = gUserSettings.DefaultEditor
 		
@@ -37,7 +37,7 @@ ErrHandler:
 		Exit Sub
 		
 ErrHandler: 
-		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & 2042))
+		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & Common_cmdBrowseClickError))
 		
 	End Sub
 	
@@ -46,9 +46,9 @@ ErrHandler:
 		' Each DeleteSetting runs even if an earlier section is missing and raises an error.
 		On Error Resume Next ' It doesn't matter if these fail
 		
-        DeleteSetting(My.Application.Info.Title, My.Resources.Resources.ResourceManager.GetString("str" & 1217))
-        DeleteSetting(My.Application.Info.Title, My.Resources.Resources.ResourceManager.GetString("str" & 1218))
-        DeleteSetting(My.Application.Info.Title, My.Resources.Resources.ResourceManager.GetString("str" & 1219))
+        DeleteSetting(My.Application.Info.Title, My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_cmdClrHist_Click_PathHistory))
+        DeleteSetting(My.Application.Info.Title, My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_cmdClrHist_Click_ExtHistory))
+        DeleteSetting(My.Application.Info.Title, My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_cmdClrHist_Click_PatternHistory))
 
 
 	End Sub
@@ -62,12 +62,12 @@ ErrHandler:
 		gUserSettings.DontShowTipSmartMark = 0
 		gUserSettings.DontShowWarnProtWin = 0
 		gUserSettings.DontShowSrchPersonal = 0
-        MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & 1220), CType(MsgBoxStyle.Information + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Resources.Resources.ResourceManager.GetString("str" & 1221))
+        MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_cmdResetTips_Click_WarningsNTips), CType(MsgBoxStyle.Information + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_cmdResetTips_Click_ResetWarningsNTips))
 		
 		Exit Sub
 		
 ErrHandler: 
-		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & 2046))
+		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & Common_cmdResetTips_ClickError))
 		
 	End Sub
 	
@@ -91,7 +91,7 @@ ErrHandler:
 		Exit Sub
 		
 ErrHandler: 
-		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & 2047))
+		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & Common_frmOptionsForm_LoadError))
 		
 	End Sub
 	
@@ -113,7 +113,7 @@ ErrHandler:
 		Exit Sub
 		
 ErrHandler: 
-		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & 2043))
+		ReportError(Err.Number, My.Resources.Resources.ResourceManager.GetString("str" & Common_OKButtonClickError))
 		
 	End Sub
 	
@@ -139,7 +139,7 @@ ErrHandler:
 		' A negative entry such as "-5" stays in the box, shows the message and keeps focus on the
 		' field.
 		If Len(txtMinFileSize.Text) > 0 And theNum < 0 Then
-            MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & 1222), CType(MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, MsgBoxStyle), My.Resources.Resources.ResourceManager.GetString("str" & 1223))
+            MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_txtMinFileSize_Validate_MinFileSize), CType(MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, MsgBoxStyle), My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_txtMinFileSize_Validate_MinFile))
 			Cancel = True
 			GoTo EventExitSub
 		End If
@@ -150,7 +150,7 @@ ErrHandler:
 		' Overflow (error 6) is cleared silently. Any other error is shown before the field is
 		' emptied and focus is held.
 		If Err.Number <> 6 Then
-			MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & 2000) & My.Resources.Resources.ResourceManager.GetString("str" & 4003) & " " & Err.Description & My.Resources.Resources.ResourceManager.GetString("str" & 4007) & Err.Number & My.Resources.Resources.ResourceManager.GetString("str" & 4008), MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, My.Resources.Resources.ResourceManager.GetString("str" & 2000))
+			MsgBox(My.Resources.Resources.ResourceManager.GetString("str" & Common_error) & My.Resources.Resources.ResourceManager.GetString("str" & Common_colon) & " " & Err.Description & My.Resources.Resources.ResourceManager.GetString("str" & Common_openBracket) & Err.Number & My.Resources.Resources.ResourceManager.GetString("str" & Common_closeBracket), MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, My.Resources.Resources.ResourceManager.GetString("str" & Common_error))
 		End If
         txtMinFileSize.Text = ""
         Cancel = True
@@ -175,37 +175,37 @@ EventExitSub:
                     If (TypeName(obj) <> "ListView" And TypeName(obj) <> "ImageList" And TypeName(obj) <> "Timer" And TypeName(obj) <> "Image" And TypeName(obj) <> "ProgressBar" And TypeName(obj) <> "Menu") Then
                         ' Each call returns a new Font, so the charset change must be kept before
                         ' the name is changed.
-                        obj.Font = VB6.FontChangeGdiCharSet(obj.Font, CByte(My.Resources.Resources.ResourceManager.GetString("str" & 7000)))
-                        obj.Font = VB6.FontChangeName(obj.Font, My.Resources.Resources.ResourceManager.GetString("str" & 7001))
+                        obj.Font = VB6.FontChangeGdiCharSet(obj.Font, CByte(My.Resources.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
+                        obj.Font = VB6.FontChangeName(obj.Font, My.Resources.Resources.ResourceManager.GetString("str" & Common_JpFont))
                     End If
                 Next obj
         End Select
 	End Sub
 	
 	Private Sub InitLocale_String()
-		CancelButton_Renamed.Text = My.Resources.Resources.ResourceManager.GetString("str" & 3037)
-		Check1.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1224)
-		chkDupFilename.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1225)
-		chkFileContent.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1226)
-		chkFilename.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1225)
-		chkLoadTipsAtStartup.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1227)
-		chkNoTooltips.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1228)
-		chkSameFileExt.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1229)
-		cmdBrowse.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1127)
-		cmdClrHist.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1231)
-		cmdResetTips.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1232)
-		Frame1.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1233)
-		Frame2.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1234)
-		Frame3.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1235)
-		Frame4.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1236)
-		Text = My.Resources.Resources.ResourceManager.GetString("str" & 1237)
-		Label3.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1238)
-		Label4.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1239)
-		Label6.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1240)
-		Label7.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1241)
-		OKButton.Text = My.Resources.Resources.ResourceManager.GetString("str" & 3038)
-		OptExact.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1242)
-		OptFuzzy.Text = My.Resources.Resources.ResourceManager.GetString("str" & 1243)
+		CancelButton_Renamed.Text = My.Resources.Resources.ResourceManager.GetString("str" & Common_Cancel)
+		Check1.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_FileSize)
+		chkDupFilename.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Filename)
+		chkFileContent.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_FileContent)
+		chkFilename.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Filename)
+		chkLoadTipsAtStartup.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_ShowTipsAtStartup)
+		chkNoTooltips.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_initLocale_DisableToolTips)
+		chkSameFileExt.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Fileextension)
+		cmdBrowse.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Browse)
+		cmdClrHist.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_ClearHistory)
+		cmdResetTips.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_ResetWarningsNTips)
+		Frame1.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_DuplicateFileDefinitions)
+		Frame2.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_DefaultEditor)
+		Frame3.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_DefaultMinFileSize)
+		Frame4.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Misc)
+		Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Options)
+		Label3.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_SameName)
+		Label4.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_Duplicates)
+		Label6.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_KB)
+		Label7.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_FileContentComparisonMode)
+		OKButton.Text = My.Resources.Resources.ResourceManager.GetString("str" & Common_OK)
+		OptExact.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_ByteByByteComparison)
+		OptFuzzy.Text = My.Resources.Resources.ResourceManager.GetString("str" & frmOptions_InitLocale_SimpleFuzzyMatch)
 	End Sub
 	
 	Public Sub InitLocale()
