@@ -33,7 +33,7 @@ Friend Class frmMyMsgBox
         Me.Close()
         Exit Sub
 L0:
-        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2044))
+        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_cmdCancel_ClickError))
     End Sub
 
     Private Sub frmMyMsgBox_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -64,7 +64,7 @@ L0:
 
         Exit Sub
 L0:
-        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2045))
+        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_frmMyMsgBoxForm_LoadError))
     End Sub
 
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
@@ -75,7 +75,7 @@ L0:
         Me.Close()
         Exit Sub
 L0:
-        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2043))
+        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_OKButtonClickError))
     End Sub
     Private Sub InitLocale_FontFormat()
         Dim objCont As System.Windows.Forms.Control
@@ -87,18 +87,18 @@ L0:
             Case "Jp"
                 For Each objCont In Me.Controls
                     If (TypeName(objCont) <> "ListView") And (TypeName(objCont) <> "ImageList") And (TypeName(objCont) <> "Timer") And (TypeName(objCont) <> "Image") And (TypeName(objCont) <> "ProgressBar") And (TypeName(objCont) <> "Menu") Then
-                        objCont.Font = VB6.FontChangeGdiCharSet(objCont.Font, CByte(My.Resources.ResourceManager.GetString("str" & 7000)))
-                        objCont.Font = VB6.FontChangeName(objCont.Font, My.Resources.ResourceManager.GetString("str" & 7001))
+                        objCont.Font = VB6.FontChangeGdiCharSet(objCont.Font, CByte(My.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
+                        objCont.Font = VB6.FontChangeName(objCont.Font, My.Resources.ResourceManager.GetString("str" & Common_JpFont))
                     End If
                 Next objCont
         End Select
     End Sub
     Private Sub InitLocale_String()
 
-        chkDontShow.Text = My.Resources.ResourceManager.GetString("str" & 1213)
-        cmdCancel.Text = My.Resources.ResourceManager.GetString("str" & 3037)
-        Me.Text = My.Resources.ResourceManager.GetString("str" & 1214)
-        OKButton.Text = My.Resources.ResourceManager.GetString("str" & 3038)
+        chkDontShow.Text = My.Resources.ResourceManager.GetString("str" & frmMyMsgBox_InitLocale_DonShowThisDialogAgain)
+        cmdCancel.Text = My.Resources.ResourceManager.GetString("str" & Common_Cancel)
+        Me.Text = My.Resources.ResourceManager.GetString("str" & frmMyMsgBox_InitLocale_Dialog)
+        OKButton.Text = My.Resources.ResourceManager.GetString("str" & Common_OK)
 
     End Sub
     Sub InitLocale()
