@@ -82,12 +82,12 @@ Error_Renamed:
 
         'Add all Mark Folders
         mSearchDB.DeleteAllFoldersToMark()
-        Dim incomple As Boolean = False
+        Dim markByFolder As Boolean = False
         For Each n As TreeNode In GetCheckedNodes(Me.TvwFolders.Nodes)
             ' Only nodes that end a stored folder path carry a FolderID; checked intermediate
             ' nodes add nothing.
             If n.Tag IsNot Nothing Then
-                incomple = True
+                markByFolder = True
                 mSearchDB.AddFolderToMark(n.Tag)
             End If
         Next
@@ -96,7 +96,7 @@ Error_Renamed:
         ' When folders or a pattern narrow the marking and fully marked groups are not protected,
         ' a Yes answer turns protection on and returns without marking, so the user can press Mark
         ' again.
-        If (incomple Or lstPattern.Text.Trim() <> String.Empty) And chkIfAllMarked.Checked = False Then
+        If (markByFolder Or lstPattern.Text.Trim() <> String.Empty) And chkIfAllMarked.Checked = False Then
             If MsgBox(My.Resources.DialogMessage.SM_MarkAll1 & vbCrLf & My.Resources.DialogMessage.SM_MarkAll2 & vbCrLf & My.Resources.DialogMessage.SM_MarkAll3, MsgBoxStyle.Critical Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 chkIfAllMarked.Checked = True
                 Exit Sub
@@ -118,7 +118,7 @@ Error_Renamed:
         End If
 
 
-        mSearchDB.Mark(True, lstDate.SelectedIndex, lstFileLength.SelectedIndex, lstSize.SelectedIndex, False, lstPattern.Text, incomple)
+        mSearchDB.Mark(True, lstDate.SelectedIndex, lstFileLength.SelectedIndex, lstSize.SelectedIndex, False, lstPattern.Text, markByFolder)
 
         If ChkFillUnselectedGroup.Checked Then
             mSearchDB.MarkAllUnSelectedGroups()
