@@ -159,7 +159,7 @@ EventExitSub:
 	End Sub
 	
 	Private Sub InitLocale_FontFormat()
-		Dim obj As System.Windows.Forms.Control
+		Dim ctl As System.Windows.Forms.Control
 
 		' Locale check
 		Dim locName As String ' 2 letter code to select the proper init
@@ -170,15 +170,15 @@ EventExitSub:
         Select Case locName
             Case "Jp"
                 '* Loop through all controls and change a font if need be
-                For Each obj In Me.Controls
+                For Each ctl In Me.Controls
                     ' Leave ListView and other non-text controls alone
-                    If (TypeName(obj) <> "ListView" And TypeName(obj) <> "ImageList" And TypeName(obj) <> "Timer" And TypeName(obj) <> "Image" And TypeName(obj) <> "ProgressBar" And TypeName(obj) <> "Menu") Then
+                    If (TypeName(ctl) <> "ListView" And TypeName(ctl) <> "ImageList" And TypeName(ctl) <> "Timer" And TypeName(ctl) <> "Image" And TypeName(ctl) <> "ProgressBar" And TypeName(ctl) <> "Menu") Then
                         ' Each call returns a new Font, so the charset change must be kept before
                         ' the name is changed.
-                        obj.Font = VB6.FontChangeGdiCharSet(obj.Font, CByte(My.Resources.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
-                        obj.Font = VB6.FontChangeName(obj.Font, My.Resources.Resources.ResourceManager.GetString("str" & Common_JpFont))
+                        ctl.Font = VB6.FontChangeGdiCharSet(ctl.Font, CByte(My.Resources.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
+                        ctl.Font = VB6.FontChangeName(ctl.Font, My.Resources.Resources.ResourceManager.GetString("str" & Common_JpFont))
                     End If
-                Next obj
+                Next ctl
         End Select
 	End Sub
 	
