@@ -27,17 +27,17 @@ Friend Class frmMyMsgBox
     ''' Esc also lands here because this button is the form's CancelButton.
     ''' </summary>
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         Rtn = enumMyMsgBoxRtn.RtnCancel
         Me.Close()
         Exit Sub
-L0:
+ErrHandler:
         MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_cmdCancel_ClickError))
     End Sub
 
     Private Sub frmMyMsgBox_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' InitLocale overwrites the caption with a resource string, so Title must be applied after
         ' it.
@@ -63,18 +63,18 @@ L0:
         End Select
 
         Exit Sub
-L0:
+ErrHandler:
         MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_frmMyMsgBoxForm_LoadError))
     End Sub
 
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' Closing from the title bar skips this and leaves Rtn at rtnUnchecked.
         Rtn = CType(IIf(chkDontShow.CheckState = System.Windows.Forms.CheckState.Checked, enumMyMsgBoxRtn.rtnChecked, enumMyMsgBoxRtn.rtnUnchecked), enumMyMsgBoxRtn)
         Me.Close()
         Exit Sub
-L0:
+ErrHandler:
         MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_OKButtonClickError))
     End Sub
     Private Sub InitLocale_FontFormat()
