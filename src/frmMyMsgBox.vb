@@ -27,17 +27,17 @@ Friend Class frmMyMsgBox
     ''' Esc also lands here because this button is the form's CancelButton.
     ''' </summary>
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         Rtn = enumMyMsgBoxRtn.RtnCancel
         Me.Close()
         Exit Sub
-L0:
-        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2044))
+ErrHandler:
+        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_cmdCancel_ClickError))
     End Sub
 
     Private Sub frmMyMsgBox_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' InitLocale overwrites the caption with a resource string, so Title must be applied after
         ' it.
@@ -63,19 +63,19 @@ L0:
         End Select
 
         Exit Sub
-L0:
-        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2045))
+ErrHandler:
+        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_frmMyMsgBoxForm_LoadError))
     End Sub
 
     Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         ' Closing from the title bar skips this and leaves Rtn at rtnUnchecked.
         Rtn = CType(IIf(chkDontShow.CheckState = System.Windows.Forms.CheckState.Checked, enumMyMsgBoxRtn.rtnChecked, enumMyMsgBoxRtn.rtnUnchecked), enumMyMsgBoxRtn)
         Me.Close()
         Exit Sub
-L0:
-        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & 2043))
+ErrHandler:
+        MainLib.ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_OKButtonClickError))
     End Sub
     Private Sub InitLocale_FontFormat()
         Dim objCont As System.Windows.Forms.Control
@@ -87,18 +87,18 @@ L0:
             Case "Jp"
                 For Each objCont In Me.Controls
                     If (TypeName(objCont) <> "ListView") And (TypeName(objCont) <> "ImageList") And (TypeName(objCont) <> "Timer") And (TypeName(objCont) <> "Image") And (TypeName(objCont) <> "ProgressBar") And (TypeName(objCont) <> "Menu") Then
-                        objCont.Font = VB6.FontChangeGdiCharSet(objCont.Font, CByte(My.Resources.ResourceManager.GetString("str" & 7000)))
-                        objCont.Font = VB6.FontChangeName(objCont.Font, My.Resources.ResourceManager.GetString("str" & 7001))
+                        objCont.Font = VB6.FontChangeGdiCharSet(objCont.Font, CByte(My.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
+                        objCont.Font = VB6.FontChangeName(objCont.Font, My.Resources.ResourceManager.GetString("str" & Common_JpFont))
                     End If
                 Next objCont
         End Select
     End Sub
     Private Sub InitLocale_String()
 
-        chkDontShow.Text = My.Resources.ResourceManager.GetString("str" & 1213)
-        cmdCancel.Text = My.Resources.ResourceManager.GetString("str" & 3037)
-        Me.Text = My.Resources.ResourceManager.GetString("str" & 1214)
-        OKButton.Text = My.Resources.ResourceManager.GetString("str" & 3038)
+        chkDontShow.Text = My.Resources.ResourceManager.GetString("str" & frmMyMsgBox_InitLocale_DonShowThisDialogAgain)
+        cmdCancel.Text = My.Resources.ResourceManager.GetString("str" & Common_Cancel)
+        Me.Text = My.Resources.ResourceManager.GetString("str" & frmMyMsgBox_InitLocale_Dialog)
+        OKButton.Text = My.Resources.ResourceManager.GetString("str" & Common_OK)
 
     End Sub
     Sub InitLocale()
