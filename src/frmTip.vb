@@ -58,7 +58,7 @@ Partial Friend Class frmTip
 
 Err_Renamed:
 
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_DoNextTipError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_DoNextTipError))
 
     End Sub
     Public Function LoadTips(ByRef sFile As String) As Boolean
@@ -99,7 +99,7 @@ Err_Renamed:
         ' A read error counts the same as a missing file, so Load shows the not-found text.
         FileClose(iFN)
         LoadTips = False
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_LoadTipsError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_LoadTipsError))
 
     End Function
     ''' <summary>
@@ -119,7 +119,7 @@ Err_Renamed:
         Exit Sub
 
 Err_Renamed:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_chkLoadTipsAtStartup_ClickError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_chkLoadTipsAtStartup_ClickError))
 
     End Sub
     Private Sub cmdNextTip_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNextTip.Click
@@ -132,7 +132,7 @@ Err_Renamed:
         Exit Sub
 
 Err_Renamed:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_cmdNextTip_ClickError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_cmdNextTip_ClickError))
 
     End Sub
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
@@ -144,7 +144,7 @@ Err_Renamed:
         Exit Sub
 
 Err_Renamed:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_cmdOK_ClickError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_cmdOK_ClickError))
 
     End Sub
     Private Sub frmTip_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -162,13 +162,13 @@ Err_Renamed:
 
         ' On False the label gets a message built from resource strings around the file name.
         If Not Me.LoadTips(My.Application.Info.DirectoryPath & "\" & TIP_FILE) Then
-            lblTipText.Text = My.Resources.ResourceManager.GetString("str" & CStr(frmTip_Form_Load_ThatThe)) & TIP_FILE & My.Resources.ResourceManager.GetString("str" & CStr(frmTip_Form_Load_FileWasNotFoundQ)) & vbNewLine & vbNewLine & My.Resources.ResourceManager.GetString("str" & CStr(frmTip_Form_Load_CreateATextFileNamed)) & TIP_FILE & My.Resources.ResourceManager.GetString("str" & CStr(frmTip_Form_Load_UsingNotePad)) & My.Resources.ResourceManager.GetString("str" & CStr(frmTip_Form_Load_SameDir))
+            lblTipText.Text = My.Resources.ResourceManager.GetString("str" & frmTip_Form_Load_ThatThe) & TIP_FILE & My.Resources.ResourceManager.GetString("str" & frmTip_Form_Load_FileWasNotFoundQ) & vbNewLine & vbNewLine & My.Resources.ResourceManager.GetString("str" & frmTip_Form_Load_CreateATextFileNamed) & TIP_FILE & My.Resources.ResourceManager.GetString("str" & frmTip_Form_Load_UsingNotePad) & My.Resources.ResourceManager.GetString("str" & frmTip_Form_Load_SameDir)
         End If
 
         Exit Sub
 
 Err_Renamed:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_frmTipsForm_LoadError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_frmTipsForm_LoadError))
 
     End Sub
     Public Sub DisplayCurrentTip()
@@ -181,7 +181,7 @@ Err_Renamed:
         Exit Sub
 
 Err_Renamed:
-        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & CStr(Common_DisplayCurrentTipError)))
+        ReportError(Err.Number, My.Resources.ResourceManager.GetString("str" & Common_DisplayCurrentTipError))
 
     End Sub
     Private Sub InitLocale_FontFormat()
@@ -189,7 +189,7 @@ Err_Renamed:
         Dim sCharSet As String
         Dim oControl As System.Windows.Forms.Control
 
-        sCharSet = My.Resources.ResourceManager.GetString("str" & CStr(10))
+        sCharSet = My.Resources.ResourceManager.GetString("str" & 10)
 
         Select Case sCharSet
             ' Only the "Jp" resource value changes fonts; any other value keeps the designer
@@ -202,8 +202,8 @@ Err_Renamed:
                     If TypeName(oControl) <> "ListView" And TypeName(oControl) <> "ImageList" And TypeName(oControl) <> "Timer" And TypeName(oControl) <> "Image" And TypeName(oControl) <> "ProgressBar" And TypeName(oControl) <> "Menu" Then 'The Menu And Image Control Don't have Font property.
                         ' Me.Controls holds only top-level controls; the two labels inside
                         ' Picture1 set no font of their own, so they follow the panel's.
-                        oControl.Font = VB6.FontChangeGdiCharSet(oControl.Font, CByte(My.Resources.ResourceManager.GetString("str" & CStr(Common_JpCharSet))))
-                        oControl.Font = VB6.FontChangeName(oControl.Font, My.Resources.ResourceManager.GetString("str" & CStr(Common_JpFont)))
+                        oControl.Font = VB6.FontChangeGdiCharSet(oControl.Font, CByte(My.Resources.ResourceManager.GetString("str" & Common_JpCharSet)))
+                        oControl.Font = VB6.FontChangeName(oControl.Font, My.Resources.ResourceManager.GetString("str" & Common_JpFont))
                     End If
                 Next
 
@@ -212,11 +212,11 @@ Err_Renamed:
     End Sub
     Private Sub InitLocale_String()
 
-        chkLoadTipsAtStartup.Text = My.Resources.ResourceManager.GetString("str" & CStr(frmTip_InitLocale_ShowTipsAtStartup))
-        cmdNextTip.Text = My.Resources.ResourceManager.GetString("str" & CStr(frmTip_InitLocale_NextTip))
-        cmdOK.Text = My.Resources.ResourceManager.GetString("str" & CStr(Common_OK))
-        Text = My.Resources.ResourceManager.GetString("str" & CStr(frmTip_InitLocale_TipOfTheDay))
-        Label1.Text = My.Resources.ResourceManager.GetString("str" & CStr(frmTip_InitLocale_DidYouKnow))
+        chkLoadTipsAtStartup.Text = My.Resources.ResourceManager.GetString("str" & frmTip_InitLocale_ShowTipsAtStartup)
+        cmdNextTip.Text = My.Resources.ResourceManager.GetString("str" & frmTip_InitLocale_NextTip)
+        cmdOK.Text = My.Resources.ResourceManager.GetString("str" & Common_OK)
+        Text = My.Resources.ResourceManager.GetString("str" & frmTip_InitLocale_TipOfTheDay)
+        Label1.Text = My.Resources.ResourceManager.GetString("str" & frmTip_InitLocale_DidYouKnow)
 
     End Sub
 
