@@ -223,8 +223,8 @@ Skip:
                     objPath = lstPath.Items.Add(strExt, SearchSourceIcon.ssiFiles)
                 End If
             End If
-            objPath.SubItems.Add(IIf(chkSubDir.Checked, MyLoadResString(Common_Yes).ToString, _
-                    MyLoadResString(Common_No).ToString))
+            objPath.SubItems.Add(IIf(chkSubDir.Checked, MyLoadResString(Common_Yes), _
+                    MyLoadResString(Common_No)))
             ' The network test uses sPath, which has no trailing backslash and has not been
             ' swapped to its UNC form.
             If IsNetworkDrive(sPath) Then
