@@ -287,7 +287,7 @@ EndSub:
 		Dim sLocale As String
         Dim vCtrl As Control
 		
-		sLocale = My.Resources.Resources.ResourceManager.GetString("str" & 10)
+		sLocale = My.Resources.Resources.ResourceManager.GetString("str" & Version)
 		Select Case sLocale
 			Case "Jp"
                 For Each vCtrl In Me.Controls

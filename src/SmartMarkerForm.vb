@@ -263,7 +263,7 @@ Error_Renamed:
 
     Private Sub InitLocale_FontFormat()
 		Dim ctl As Control
-		Select Case Resource.MyLoadResString(10)
+		Select Case Resource.MyLoadResString(Resource.Version)
 			Case "Jp"
 				For	Each ctl In Controls
 					If TypeName(ctl) <> "ImageList" And TypeName(ctl) <> "Timer" And TypeName(ctl) <> "Image" And TypeName(ctl) <> "ProgressBar" And TypeName(ctl) <> "Menu" And TypeName(ctl) <> "Line" Then

@@ -81,7 +81,7 @@ ErrHandler:
         Dim objCont As System.Windows.Forms.Control
         Dim sLangCode As String
 
-        sLangCode = My.Resources.ResourceManager.GetString("str" & 10)
+        sLangCode = My.Resources.ResourceManager.GetString("str" & Version)
         ' Only "Jp" changes fonts; other codes keep the designer fonts.
         Select Case sLangCode
             Case "Jp"

@@ -165,7 +165,7 @@ EventExitSub:
 		Dim locName As String ' 2 letter code to select the proper init
 		
 		' Only the code "Jp" changes fonts. Any other value keeps the designer fonts.
-		locName = My.Resources.Resources.ResourceManager.GetString("str" & 10)
+		locName = My.Resources.Resources.ResourceManager.GetString("str" & Version)
 		
         Select Case locName
             Case "Jp"

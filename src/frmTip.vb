@@ -189,7 +189,7 @@ Err_Renamed:
         Dim sCharSet As String
         Dim oControl As System.Windows.Forms.Control
 
-        sCharSet = My.Resources.ResourceManager.GetString("str" & 10)
+        sCharSet = My.Resources.ResourceManager.GetString("str" & Version)
 
         Select Case sCharSet
             ' Only the "Jp" resource value changes fonts; any other value keeps the designer
