@@ -31,7 +31,7 @@ Public Class ExportTests
         Using fx As New ScanFixture
             Dim expected As List(Of String) = ScanTwoGroups(fx)
             Dim file As String = fx.Root & "/result.csv"
-            fx.DB.ExportResult(file, 0)
+            fx.DB.ExportResult(file, ExportHelper.EnumExportType.CSV)
             Dim lines() As String = IO.File.ReadAllText(file).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal("""Marked"",""FolderPath"",""FileName"",""FileSize"",""FileID"",""ModDate"",""SingleInstanced"",""NTFSNumOfLinks"",""DupeGroupID""", lines(0))
             Assert.StartsWith("False,""", lines(1))
@@ -54,7 +54,7 @@ Public Class ExportTests
         Using fx As New ScanFixture
             Dim expected As List(Of String) = ScanTwoGroups(fx)
             Dim file As String = fx.Root & "/result.xls"
-            fx.DB.ExportResult(file, 1)
+            fx.DB.ExportResult(file, ExportHelper.EnumExportType.XLS)
             Dim rows As New List(Of String)
             Using fs As New FileStream(file, FileMode.Open)
                 Dim sheet = New HSSFWorkbook(fs).GetSheet("SheetResult")
